@@ -583,9 +583,7 @@ Public Class LorvaFen
         Else
             distB = b2 - b1
         End If
-        ' This returns 0 whenever the two L values are equal, however far apart a and b are.
-        ' Example: dL=10 and an a/b distance of 4 give √(100·4) = 20.
-        Return Math.Sqrt(distV * distV * Math.Sqrt(distA * distA + distB * distB))
+        Return Math.Sqrt(distV * distV + distA * distA + distB * distB)
     End Function
 
 

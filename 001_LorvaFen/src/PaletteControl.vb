@@ -434,6 +434,53 @@ Partial Public Class PaletteControl
     End Sub
 
     ''' <summary>
+    ''' Builds the cells of the current style, keyed by location and indexed 0..Count-1, and sizes
+    ''' the control to them. Existing colours are kept where the count allows.
+    ''' </summary>
+    ''' <remarks>Patch16 and Patch4 follow PaletteControl_new's 400x300 patches.</remarks>
+    Private Sub MakePalette()
+        Dim old As CellList = Me._Cells
+        Dim rects As New ArrayList
+        Dim rows As Integer = -1, cols As Integer = 1
+        Select Case Me._Style
+            Case PaletteStyle.Patch16
+                Dim x As Integer() = {0, 100, 140, 180, 220, 260, 300, 0, 100, 300, 0, 100, 140, 180, 220, 260, 300}
+                Dim w As Integer() = {100, 40, 40, 40, 40, 40, 100, 100, 200, 100, 100, 40, 40, 40, 40, 40, 100}
+                For i As Integer = 0 To 16
+                    rects.Add(New Rectangle(x(i), If(i < 7, 0, If(i < 10, 100, 200)), w(i), 100))
+                Next
+            Case PaletteStyle.Patch4
+                rects.AddRange(New Rectangle() {New Rectangle(0, 0, 160, 300), New Rectangle(160, 0, 80, 90), _
+                    New Rectangle(240, 0, 160, 300), New Rectangle(80, 90, 240, 120), New Rectangle(160, 210, 80, 90)})
+            Case PaletteStyle.Slim
+                rows = _slimM : cols = _slimN
+            Case PaletteStyle.CustomMxN
+                rows = _customM : cols = _customN
+            Case Else
+                rows = _hugeM : cols = _hugeN
+        End Select
+        Dim sz As Size = Me._CellSize(Me._Style)
+        Dim gap As Integer = Me._Gaps(Me._Style)
+        For i As Integer = 0 To rows * cols - 1
+            rects.Add(New Rectangle((i Mod cols) * (sz.Width + gap), (i \ cols) * (sz.Height + gap), sz.Width, sz.Height))
+        Next
+
+        Me._Cells = New CellList
+        Dim bounds As Rectangle
+        For i As Integer = 0 To rects.Count - 1
+            Dim c As New Cell(Color.White, rects(i), i)
+            If i < old.Count Then c.cColor = old.GetCell(i).cColor
+            If rows > 0 Then
+                c.row = i \ cols
+                c.col = i Mod cols
+            End If
+            Me._Cells.Add(c.Rect.Location.ToString(), c)
+            bounds = Rectangle.Union(bounds, c.Rect)
+        Next
+        Me.Size = New Size(bounds.Right, bounds.Bottom)
+    End Sub
+
+    ''' <summary>
     ''' Repaints the control.
     ''' </summary>
     ''' <remarks></remarks>
@@ -1221,7 +1268,7 @@ Partial Public Class PaletteControl
                 Dim myArgs As paletteControlEventArgs
 
                 If (Me._Style = PaletteStyle.Patch16 Or Me._Style = PaletteStyle.Patch4) Then
-                    myArgs = New paletteControlEventArgs(Me._Cells.GetCell(Me._Firsts(Me._Style)).cColor)
+                    myArgs = New paletteControlEventArgs(CType(Me._Cells.GetCell(Me._Firsts(Me._Style)), Cell).cColor)
                 Else
                     myArgs = New paletteControlEventArgs(Me.pColor)
                 End If

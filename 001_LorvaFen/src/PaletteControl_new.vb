@@ -225,16 +225,16 @@ Public Class PaletteControl_new
     ''' e.Y. No repaint follows.
     ''' </summary>
     Public Sub SetLockStatus(ByVal IsLocked As Boolean, ByVal x As Integer, ByVal y As Integer)
-        _Cells.Item(x, y).IsLocked = IsLocked
+        _Cells(x, y).IsLocked = IsLocked
     End Sub
     Public Sub SetLockStatus_All(ByVal IsLockedAll As Boolean)
-        Dim tmpCell As Cell
+        Dim tmpCell As Cell_new
         For Each tmpCell In _Cells.Values
             tmpCell.isLocked = IsLockedAll
         Next tmpCell
     End Sub
     Public Sub SetLockStatus_ReverseAll()
-        Dim tmpCell As Cell
+        Dim tmpCell As Cell_new
         For Each tmpCell In _Cells.Values
             tmpCell.isLocked = Not tmpCell.isLocked
         Next tmpCell
@@ -242,7 +242,7 @@ Public Class PaletteControl_new
     Public Sub SetSelectStatus_All(ByVal IsSelectAll As Boolean)
         _SelectCellList.Clear()
         If IsSelectAll Then
-            Dim tmpCell As Cell
+            Dim tmpCell As Cell_new
             For Each tmpCell In _Cells.Values
                 _SelectCellList.Add(tmpCell)
             Next tmpCell
@@ -1189,8 +1189,8 @@ Public Class PaletteControl_new
     Private Sub CellsSwap(ByVal c1 As Point, ByVal c2 As Point)
         Try
             Dim cell1, cell2 As Cell_new
-            cell1 = _Cells.Item(c1.X, c1.Y)
-            cell2 = _Cells.Item(c2.X, c2.Y)
+            cell1 = _Cells(c1.X, c1.Y)
+            cell2 = _Cells(c2.X, c2.Y)
             If cell1 Is Nothing Or cell2 Is Nothing Then Exit Sub
             If cell1.cIndex = cell2.cIndex Then Exit Sub
             If DuoColorMode = True AndAlso (cell1.cIndex = _StartIdx(_Style) Or cell2.cIndex = _StartIdx(_Style)) Then Exit Sub
@@ -1372,6 +1372,20 @@ Public Class PaletteControl_new
         End If
         RaiseEvent PaletteControl_DoubleClickEvent(StartColor)
     End Sub
+    ''' <summary>
+    ''' A left press over a cell starts a drag. A drop outside hands on the selected colours when the
+    ''' pressed cell is selected, else the pressed cell's colour.
+    ''' </summary>
+    Private Sub PaletteControl_new_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> Windows.Forms.MouseButtons.Left OrElse _Cells(e.X, e.Y) Is Nothing Then Exit Sub
+        _DraggedPoint = e.Location
+        _DragColorList.Clear()
+        If _SelectCellList.Contains(_Cells(e.X, e.Y)) Then
+            _DragColorList.AddRange(SelectedColors)
+        Else
+            _DragColorList.Add(_Cells(e.X, e.Y).cColor)
+        End If
+    End Sub
     Private Sub PaletteControl_new_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         ' A _DraggedPoint equal to Point.Empty means no drag is in progress.
         If _DraggedPoint = Nothing Or Me.Cursor = Cursors.SizeAll Then Exit Sub
@@ -1395,12 +1409,12 @@ Public Class PaletteControl_new
                 RaiseEvent PaletteControl_SelectNewCellEvent(Nothing, _Cells(e.X, e.Y).cColor)
             End If
         Else
-            tmpCell = _Cells.Item(e.X, e.Y)
+            tmpCell = _Cells(e.X, e.Y)
 
             If Not tmpCell Is Nothing Then
                 If Not Control.ModifierKeys = Keys.Shift Then
                     If Control.ModifierKeys = Keys.Control Then
-                        _Cells.Item(e.X, e.Y).IsLocked = Not (_Cells.Item(e.X, e.Y).IsLocked)
+                        _Cells(e.X, e.Y).IsLocked = Not (_Cells(e.X, e.Y).IsLocked)
                     Else
                         _SelectCellList.Clear()
                     End If

@@ -1,0 +1,26 @@
+''' <summary>
+''' Test helper: runs an action and closes every message box or dialog that it opens, keeping the
+''' message texts, so that tests under Xvfb never wait on a click.
+''' </summary>
+Public Module Dialogs
+    Public Function Dismiss(ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim known As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim t As New Timer With {.Interval = 150}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If known.Contains(f) OrElse Not f.Modal Then Continue For
+                                   Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+        Return texts
+    End Function
+End Module
