@@ -1,9 +1,10 @@
 ''' <summary>
 ''' Test helper: runs an action and closes every message box or dialog that it opens, keeping the
-''' message texts, so that tests under Xvfb never wait on a click.
+''' message texts, so that tests under Xvfb never wait on a click. An answer, where given, handles
+''' each dialog in place of closing it.
 ''' </summary>
 Public Module Dialogs
-    Public Function Dismiss(ByVal action As Action) As List(Of String)
+    Public Function Dismiss(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim known As New List(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim t As New Timer With {.Interval = 150}
@@ -12,7 +13,7 @@ Public Module Dialogs
                                    If known.Contains(f) OrElse Not f.Modal Then Continue For
                                    Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                    texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
-                                   f.Close()
+                                   If answer Is Nothing Then f.Close() Else answer(f)
                                Next
                            End Sub
         t.Start()

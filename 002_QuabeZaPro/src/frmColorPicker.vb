@@ -851,7 +851,7 @@ Public Class frmColorPicker
                 ' Reset label for color extracted
                 Me.lbSelectAColor.Visible = True
 
-                Me._paletteExtracted = New LorvaFen.PaletteControl_new(ht, Nothing, Color.White, True, LorvaFen.PaletteControl_new.pStyle.CoorEachCell, 2, 4, 30, 30, 0, 0, 0)
+                Me._paletteExtracted = New LorvaFen.PaletteControl_new(ht, Nothing, Color.White, True, LorvaFen.PaletteControl_new.pStyle.MxN, 2, 4, 30, 30, 0, 0, 0)
                 CType(Me._paletteExtracted, Control).Show()
 
                 Me.tbImagePath.Text = dialogOpenFile.FileName

@@ -359,6 +359,24 @@ Public Class frmLicense
     Public Sub New(ByVal IsSplashScreen As Boolean)
         InitializeComponent() 'NOTE: Calls the original New().
 
+        eWeb = New eWebControl.eWebSDK
+        curRegDetails = New RegDetails(eWeb)
+        Select Case VER_DEFINED
+            Case GP_Version.GPPRO1000
+                _esActvID = esActvID_Pro : _esPubKey = esPubKey_Pro : _esSKUID = esSKUID_Pro
+            Case GP_Version.GP3000
+                _esActvID = esActvID_Cls : _esPubKey = esPubKey_Cls : _esSKUID = esSKUID_Cls
+            Case Else
+                _esActvID = esActvID_2500 : _esPubKey = esPubKey_2500 : _esSKUID = esSKUID_Cls
+        End Select
+        _tbSN_set = New TextBox() {tbSerialNum}
+        _IsRegControls = New Control() {cmdRegister}
+        _IsTrialControls = New Control() {lbTrialNotice, cmdTry}
+        _IsNotRegControls = New Control() {lbUserName, tbUserName, lbSerialNumber, tbSerialNum, cmdOK, lbPurchaseNow}
+        For Each c As Control In _IsNotRegControls
+            c.Visible = False
+        Next
+
         _IsSplashScreen = IsSplashScreen
         If isReg Then
             If IsSplashScreen Then

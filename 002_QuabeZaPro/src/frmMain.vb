@@ -69,7 +69,7 @@ Public Class frmMain
             _pBlobLAB = New PaletteControl_new
             With _pBlobLAB
                 .Location = New Point(0, 0)
-                .SetPaletteStyle(PaletteControl_new.pStyle.TINTSHADES_BLOB, 1, 5, 30, 30, 0)
+                .SetPaletteStyle(PaletteControl_new.pStyle.MxN, 1, 5, 30, 30, 0)
                 .Dock = DockStyle.Fill
                 .Show()
             End With
@@ -93,7 +93,7 @@ Public Class frmMain
             _pLinearRGB = New PaletteControl_new
             With _pLinearRGB
                 .Location = New Point(0, 0)
-                .SetPaletteStyle(PaletteControl_new.pStyle.TINTSHADES_BLOB, 1, 5, 30, 30, 0)
+                .SetPaletteStyle(PaletteControl_new.pStyle.MxN, 1, 5, 30, 30, 0)
                 .Dock = DockStyle.Fill
                 .Show()
             End With
@@ -114,7 +114,7 @@ Public Class frmMain
             _pCentroidLAB = New PaletteControl_new
             With _pCentroidLAB
                 .Location = New Point(0, 0)
-                .SetPaletteStyle(PaletteControl_new.pStyle.TINTSHADES_BLOB, 1, 5, 30, 30, 0)
+                .SetPaletteStyle(PaletteControl_new.pStyle.MxN, 1, 5, 30, 30, 0)
                 .Dock = DockStyle.Fill
                 .Show()
             End With
@@ -149,7 +149,7 @@ Public Class frmMain
             _pDualBlob = New PaletteControl_new
             With _pDualBlob
                 .Location = New Point(0, 0)
-                .SetPaletteStyle(PaletteControl_new.pStyle.TINTSHADES_BLOB, 1, 5, 30, 30, 0)
+                .SetPaletteStyle(PaletteControl_new.pStyle.MxN, 1, 5, 30, 30, 0)
                 .Dock = DockStyle.Fill
                 .Show()
             End With

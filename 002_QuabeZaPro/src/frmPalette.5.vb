@@ -311,9 +311,9 @@ Partial Public Class frmPalette
         Else
             Select Case CType(sender, ToolStripMenuItem).Name
                 Case "menu4patch"
-                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.pS4patch, 1, 1, 1, 1, 0)
+                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.patch4, 1, 1, 1, 1, 0)
                 Case "menu16patch"
-                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.pS16patch, 1, 1, 1, 1, 0)
+                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.patch16, 1, 1, 1, 1, 0)
                 Case "menuCustom"
                     Dim cWin As New frmCustomLayout
                     ' _lastCustomRows of 0 or less means no custom layout has been accepted yet,
@@ -328,7 +328,7 @@ Partial Public Class frmPalette
                         ' The same locals go to the dialog and then to SetPaletteStyle, so edited
                         ' values take effect only if they come back through these arguments.
                         If cWin.ShowDialog(_activeSkin, bgColor, fColor, cRows, cCols, cWidth, cHeight, cGap) = Windows.Forms.DialogResult.OK Then
-                            _palette.SetPaletteStyle(PaletteControl_new.pStyle.pSCustom, cRows, cCols, cWidth, cHeight, cGap)
+                            _palette.SetPaletteStyle(PaletteControl_new.pStyle.MxN, cRows, cCols, cWidth, cHeight, cGap)
                             _lastCustomRows = cRows
                             _lastCustomCols = cCols
                             _lastCustomWidth = cWidth
@@ -337,17 +337,17 @@ Partial Public Class frmPalette
                         End If
                     Else
                         If cWin.ShowDialog(_activeSkin, bgColor, fColor, _lastCustomRows, _lastCustomCols, _lastCustomWidth, _lastCustomHeight, _lastCustomGap) = Windows.Forms.DialogResult.OK Then
-                            _palette.SetPaletteStyle(PaletteControl_new.pStyle.pSCustom, _lastCustomRows, _lastCustomCols, _lastCustomWidth, _lastCustomHeight, _lastCustomGap)
+                            _palette.SetPaletteStyle(PaletteControl_new.pStyle.MxN, _lastCustomRows, _lastCustomCols, _lastCustomWidth, _lastCustomHeight, _lastCustomGap)
                         End If
                     End If
                 Case "menuHuge"
                     ' These exact values (17, 30, 30, 30, 1) are what menuLayout_DropDownOpening
                     ' tests to tick Huge. Change both places together.
-                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.pSCustom, 17, 30, 30, 30, 1)
+                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.MxN, 17, 30, 30, 30, 1)
                 Case "menuSlim"
                     ' These exact values (17, 5, 17, 17, 1) are what menuLayout_DropDownOpening
                     ' tests to tick Slim. Change both places together.
-                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.pSCustom, 17, 5, 17, 17, 1)
+                    _palette.SetPaletteStyle(PaletteControl_new.pStyle.MxN, 17, 5, 17, 17, 1)
 
             End Select
         End If
@@ -477,9 +477,9 @@ Partial Public Class frmPalette
                                 If Not MsgBox("You are in Duo-color mode. Only the colors generated will be saved." & vbCr & _
                                         "To save the duo-color, save palette as image instead." & vbCr & vbCr & _
                                         "Continue anyway?", MsgBoxStyle.YesNo, "Save Palette does not support Duo-color mode") = MsgBoxResult.No Then _
-                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.PAL))
+                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.QUABEZA_3_PAL))
                             Else
-                                Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.PAL))
+                                Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.QUABEZA_3_PAL))
                             End If
 
                         Case 2
@@ -488,34 +488,34 @@ Partial Public Class frmPalette
                             If Not _palette.DuoColorMode OrElse Not MsgBox("You are in Duo-color mode. Only the colors generated will be saved." & vbCr & _
                                         "To save the duo-color, save palette as image instead." & vbCr & vbCr & _
                                         "Continue anyway?", MsgBoxStyle.YesNo, "Save Palette does not support Duo-color mode") = MsgBoxResult.No Then _
-                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.ASE))
+                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.ADOBE_ACO))
                         Case 3
                             If Not _palette.DuoColorMode OrElse Not MsgBox("You are in Duo-color mode. Only the colors generated will be saved." & vbCr & _
                                         "To save the duo-color, save palette as image instead." & vbCr & vbCr & _
                                         "Continue anyway?", MsgBoxStyle.YesNo, "Save Palette does not support Duo-color mode") = MsgBoxResult.No Then _
-                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.GPL))
+                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.ADOBE_ASE))
                         Case 4
 
                             If Not _palette.DuoColorMode OrElse Not MsgBox("You are in Duo-color mode. Only the colors generated will be saved." & vbCr & _
                                         "To save the duo-color, save palette as image instead." & vbCr & vbCr & _
                                         "Continue anyway?", MsgBoxStyle.YesNo, "Save Palette does not support Duo-color mode") = MsgBoxResult.No Then _
-                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.ACO))
+                                        Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.GIMP_GPL))
 
                         Case 5
                             ' Save as *.bmp
-                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.BMP))
+                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.IMAGE_BMP))
 
                         Case 6
                             ' Save as *.png
-                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.PNG))
+                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.IMAGE_PNG))
 
                         Case 7
                             ' Save as *.jpeg
-                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.JPEG))
+                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.IMAGE_JPG))
 
                         Case 8
                             ' Save as *.gif
-                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.GIF))
+                            Console.WriteLine("Save To " & _palette.gcFileIO.SaveAs(_palette, .FileName, PaletteControl_new.FileIOFormat.IMAGE_GIF))
                         ' Leaves before "Palette Saved." is shown.
                         Case Else
                             Console.WriteLine("Unknown file extension selected")
@@ -646,11 +646,11 @@ Partial Public Class frmPalette
             For Each subitem In menuLayout.DropDownItems
                 subitem.Checked = False
             Next
-            If _palette.Style = PaletteControl_new.pStyle.pS4patch Then
+            If _palette.Style = PaletteControl_new.pStyle.patch4 Then
                 menu4patch.Checked = True
-            ElseIf _palette.Style = PaletteControl_new.pStyle.pS16patch Then
+            ElseIf _palette.Style = PaletteControl_new.pStyle.patch16 Then
                 menu16patch.Checked = True
-            ElseIf _palette.Style = PaletteControl_new.pStyle.pSCustom Then
+            ElseIf _palette.Style = PaletteControl_new.pStyle.MxN Then
                 ' Slim and Huge are recognised only by matching the fixed values passed in
                 ' ResetLayoutMenu_Event. Any other custom layout ticks Custom.
                 If _palette.Rows = 17 And _palette.Cols = 5 And _palette.cWidth = 17 And _palette.cHeight = 17 And _palette.cGap = 1 Then
@@ -690,7 +690,7 @@ Partial Public Class frmPalette
                 pbCurrentColor.Visible = False
                 cmdEyeDropper.Visible = False
                 ' Duo-colour mode always switches to the 16-patch layout.
-                _palette.SetPaletteStyle(PaletteControl_new.pStyle.pS16patch, 1, 1, 1, 1, 0)
+                _palette.SetPaletteStyle(PaletteControl_new.pStyle.patch16, 1, 1, 1, 1, 0)
                 _palette.DuoColorMode = True
             Else
                 _palette.DuoColorMode = False
