@@ -1,0 +1,28 @@
+Imports QuabeZa_Pro
+
+Public Class EyedropperTests
+    <Fact>
+    Public Sub EyedropperPicksAColourFromTheScreen()
+        Dim target As New Form With {.BackColor = Color.FromArgb(200, 40, 90), .FormBorderStyle = FormBorderStyle.None,
+                                     .StartPosition = FormStartPosition.Manual, .Location = New Point(10, 10), .Size = New Size(100, 100)}
+        target.Show()
+        Dim window As New frmPalette(False)
+        window.Show()
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        Dim clicker = Threading.Tasks.Task.Run(Sub()
+                                                   Threading.Thread.Sleep(1000)
+                                                   Process.Start("xdotool", "mousemove 60 60 click 1").WaitForExit()
+                                               End Sub)
+        CType(window.Controls.Find("cmdEyeDropper", True).Single, Button).PerformClick()
+        clicker.Wait()
+        Assert.Equal(target.BackColor.ToArgb, window.Controls.Find("pbCurrentColor", True).Single.BackColor.ToArgb)
+        Dim palette = window.Controls.Find("pnWhite", True).Single.Controls.OfType(Of LorvaFen.PaletteControl_new).Single
+        Assert.Equal(target.BackColor.ToArgb, palette.StartColor.ToArgb)
+        Assert.Equal(target.BackColor.ToArgb, CType(palette.ColorsList(palette.StartIndex), Color).ToArgb)
+        window.Dispose()
+        target.Dispose()
+    End Sub
+End Class
