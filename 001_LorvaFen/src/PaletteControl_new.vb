@@ -88,7 +88,8 @@ Public Class PaletteControl_new
     Private _DraggedPoint As Point
 
     ''' <summary>
-    ''' A static palette skips GenerateColors, lock marks and double-click start-colour changes.
+    ''' A static palette skips GenerateColors, lock marks and double-click start-colour changes; a
+    ''' double-click hands on the cell's colour instead.
     ''' </summary>
     Private _staticPalette As Boolean
 
@@ -1360,12 +1361,14 @@ Public Class PaletteControl_new
         Repaint(True, False)
     End Sub
     ''' <summary>
-    ''' Ignored with Shift held or for a static palette. StartColor is assigned before the MxN start
-    ''' index moves, so its snapshot and regeneration still see the previous start cell.
+    ''' Ignored with Shift held. A static palette only hands on the cell's colour; otherwise
+    ''' StartColor is assigned before the MxN start index moves, so its snapshot and regeneration
+    ''' still see the previous start cell.
     ''' </summary>
     Private Sub PaletteControl_new_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
-        If Control.ModifierKeys = _ModKeys_AddToSelection Or _staticPalette = True Then Exit Sub
+        If Control.ModifierKeys = _ModKeys_AddToSelection Then Exit Sub
         If _Cells(e.X, e.Y) Is Nothing Then Exit Sub
+        If _staticPalette Then RaiseEvent PaletteControl_DoubleClickEvent(_Cells(e.X, e.Y).cColor) : Exit Sub
         StartColor = _Cells(e.X, e.Y).cColor
         If _Style = pStyle.MxN Then
             _StartIdx(_Style) = _Cells(e.X, e.Y).cIndex

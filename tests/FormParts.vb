@@ -1,0 +1,70 @@
+Imports QuabeZa_Pro
+
+''' <summary>
+''' Test helper: finds the parts of a palette window by name and sends them the events that a
+''' user's mouse and keys make.
+''' </summary>
+Public Module FormParts
+    Public Function Part(Of T As Control)(ByVal form As Control, ByVal name As String) As T
+        Return CType(form.Controls.Find(name, True).Single, T)
+    End Function
+
+    Public Function Palette(ByVal form As frmPalette) As LorvaFen.PaletteControl_new
+        Return Part(Of Panel)(form, "pnWhite").Controls.OfType(Of LorvaFen.PaletteControl_new).Single
+    End Function
+
+    Public Function MenuItem(ByVal form As frmPalette, ByVal name As String) As ToolStripMenuItem
+        Return CType(Part(Of MenuStrip)(form, "menuMain").Items.Find(name, True).Single, ToolStripMenuItem)
+    End Function
+
+    Public Function ContextItem(ByVal palette As LorvaFen.PaletteControl_new, ByVal name As String) As ToolStripItem
+        Return palette.ContextMenuStrip.Items.Find(name, True).Single
+    End Function
+
+    Public Sub Raise(ByVal target As Control, ByVal handler As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    Public Sub Press(ByVal target As Control, ByVal keys As Keys)
+        Raise(target, "OnKeyDown", New KeyEventArgs(keys))
+    End Sub
+
+    Public Function Centre(ByVal palette As LorvaFen.PaletteControl_new, ByVal index As Integer) As Point
+        Dim r As Rectangle = palette.Rect(index)
+        Return New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+    End Function
+
+    Public Sub Click(ByVal palette As LorvaFen.PaletteControl_new, ByVal at As Point, Optional ByVal release As Point? = Nothing)
+        Raise(palette, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0))
+        Dim up As Point = If(release, at)
+        Raise(palette, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, up.X, up.Y, 0))
+    End Sub
+
+    ''' <summary>Runs xdotool as a user's hands on the screen, pumping the window's events meanwhile.</summary>
+    Public Sub Xdotool(ByVal args As String)
+        Dim p As Process = Process.Start("xdotool", args)
+        While Not p.HasExited
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Settle()
+    End Sub
+
+    Public Sub Settle()
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+    End Sub
+
+    Public Function OpenWindow() As frmPalette
+        Dim window As New frmPalette(False)
+        window.Show()
+        Settle()
+        Return window
+    End Function
+
+    Public Function Argbs(ByVal colours As ArrayList) As Integer()
+        Return colours.Cast(Of Color).Select(Function(c) c.ToArgb).ToArray
+    End Function
+End Module
