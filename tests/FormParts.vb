@@ -14,11 +14,16 @@ Public Module FormParts
     End Function
 
     Public Function MenuItem(ByVal form As frmPalette, ByVal name As String) As ToolStripMenuItem
-        Return CType(Part(Of MenuStrip)(form, "menuMain").Items.Find(name, True).Single, ToolStripMenuItem)
+        Return Items(Part(Of MenuStrip)(form, "menuMain").Items).Single(Function(i) i.Name = name)
     End Function
 
-    Public Function ContextItem(ByVal palette As LorvaFen.PaletteControl_new, ByVal name As String) As ToolStripItem
-        Return palette.ContextMenuStrip.Items.Find(name, True).Single
+    Public Function ContextItem(ByVal palette As LorvaFen.PaletteControl_new, ByVal name As String) As ToolStripMenuItem
+        Return Items(palette.ContextMenuStrip.Items).Single(Function(i) i.Name = name)
+    End Function
+
+    Private Function Items(ByVal list As ToolStripItemCollection) As IEnumerable(Of ToolStripMenuItem)
+        Dim menus = list.OfType(Of ToolStripMenuItem)
+        Return menus.Concat(menus.SelectMany(Function(m) Items(m.DropDownItems)))
     End Function
 
     Public Sub Raise(ByVal target As Control, ByVal handler As String, ByVal e As EventArgs)
