@@ -13,6 +13,7 @@ Public Module Dialogs
                                    If known.Contains(f) OrElse Not f.Modal Then Continue For
                                    Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                    texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
+                                   known.Add(f)
                                    If answer Is Nothing Then f.Close() Else answer(f)
                                Next
                            End Sub

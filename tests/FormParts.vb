@@ -27,7 +27,7 @@ Public Module FormParts
     End Function
 
     Public Sub Raise(ByVal target As Control, ByVal handler As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+        target.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
     End Sub
 
     Public Sub Press(ByVal target As Control, ByVal keys As Keys)
@@ -71,5 +71,17 @@ Public Module FormParts
 
     Public Function Argbs(ByVal colours As ArrayList) As Integer()
         Return colours.Cast(Of Color).Select(Function(c) c.ToArgb).ToArray
+    End Function
+End Module
+
+''' <summary>Test helper: answers a file dialog as a user does, with a file name and a file type.</summary>
+Public Module FileDialogs
+    Public Function Choose(ByVal path As String, Optional ByVal filterIndex As Integer = 0) As Action(Of Form)
+        Return Sub(f)
+                   Dim boxes = f.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType Is GetType(ComboBox)).ToList
+                   boxes(0).SelectedIndex = filterIndex
+                   boxes(1).Text = path
+                   f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+               End Sub
     End Function
 End Module
