@@ -88,5 +88,6 @@ Public Class FileMenuTests
         AddHandler window.FormClosed, Sub() closed = True
         MenuItem(window, "menuExit").PerformClick()
         Assert.True(closed)
+        Settings.Forget()
     End Sub
 End Class

@@ -6,7 +6,16 @@ Imports QuabeZa_Pro
 ''' </summary>
 Public Module FormParts
     Public Function Part(Of T As Control)(ByVal form As Control, ByVal name As String) As T
-        Return CType(form.Controls.Find(name, True).Single, T)
+        Return CType(form.Controls.Find(name, True).Single(Function(c) Not InsidePalette(c, form)), T)
+    End Function
+
+    Private Function InsidePalette(ByVal c As Control, ByVal form As Control) As Boolean
+        Dim parent As Control = c.Parent
+        While parent IsNot form
+            If TypeOf parent Is LorvaFen.PaletteControl_new Then Return True
+            parent = parent.Parent
+        End While
+        Return False
     End Function
 
     Public Function Palette(ByVal form As frmPalette) As LorvaFen.PaletteControl_new
@@ -84,4 +93,21 @@ Public Module FileDialogs
                    f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                End Sub
     End Function
+End Module
+
+''' <summary>Test helper: the settings files that a closed palette window leaves beside the program.</summary>
+Public Module Settings
+    Public ReadOnly ConfFile As String = IO.Path.Combine(Application.StartupPath, "Conf.ini")
+    Public ReadOnly ColourFile As String = IO.Path.Combine(Application.StartupPath, "color.txt")
+
+    Public Sub Forget()
+        IO.File.Delete(ConfFile)
+        IO.File.Delete(ColourFile)
+    End Sub
+
+    ''' <summary>Sets the arguments that My.Application hands the palette window.</summary>
+    Public Sub CommandLine(ByVal ParamArray args As String())
+        Dim app = GetType(frmPalette).Assembly.GetType("QuabeZa_Pro.My.MyProject").GetProperty("Application", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        GetType(Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
+    End Sub
 End Module

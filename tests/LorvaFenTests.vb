@@ -109,7 +109,13 @@ Public Class GeneratorTests
 
     <Fact>
     Public Sub TwoColourGeneratorsLieBetweenTheirColours()
-        Dim duo As ArrayList = gc.GenerateColor(Color.Red, Color.Blue, 5, 5, 10)
+        Dim duo As ArrayList = Nothing
+        Dim many = Threading.Tasks.Task.Run(Sub()
+                                                For i As Integer = 1 To 100
+                                                    duo = gc.GenerateColor(Color.Red, Color.Blue, 5, 5, 10)
+                                                Next
+                                            End Sub)
+        Assert.True(many.Wait(60000), "the duo-colour generator must not search forever")
         Assert.Equal(10, duo.Count)
         Dim list As CellList = Cells(8)
         gc.GenerateColor_WeightedCentroid(New ArrayList From {Color.Red, Color.Yellow}, 10, 10, list, 0, 0)

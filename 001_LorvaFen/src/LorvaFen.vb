@@ -1006,25 +1006,12 @@ Public Class LorvaFen
         Do
             alpha = Rnd()
             i += 1
-            ' Each axis measures alpha from its own smaller value. The point stays inside the box
-            ' spanned by the two ends, but it is on the straight segment only when all three axes
-            ' rise in the same direction.
-            If L1 > L2 Then
-                L = L2 + alpha * (L1 - L2)
-            Else
-                L = L1 + alpha * (L2 - L1)
-            End If
-            If A1 > A2 Then
-                A = A2 + (A1 - A2) * alpha
-            Else
-                A = A1 + (A2 - A1) * alpha
-            End If
-            If B1 > B2 Then
-                B = B2 + (B1 - B2) * alpha
-            Else
-                B = B1 + (B2 - B1) * alpha
-            End If
-        Loop While Not CIEtoRGB(CInt(L), CInt(A), CInt(B), newColor)
+            ' All three axes share alpha, so the point lies on the straight segment between the
+            ' two ends.
+            L = L1 + alpha * (L2 - L1)
+            A = A1 + (A2 - A1) * alpha
+            B = B1 + (B2 - B1) * alpha
+        Loop While Not CIEtoRGB(L, A, B, newColor)
         Return newColor
     End Function
 

@@ -249,7 +249,6 @@ Partial Public Class frmPalette
 
     Private Sub frmPalette_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         StartPosition = FormStartPosition.CenterScreen
-        TopMost = menuAlwaysOnTop.Checked
         sldC.Location = trackC.Location
         sldL.Location = trackL.Location
         sldC.Width = trackC.Width
@@ -275,7 +274,9 @@ Partial Public Class frmPalette
                 _palette.Dispose()
                 _palette = _palette.gcFileIO.Load(fileName)
                 pnWhite.Controls.Add(_palette)
+                _ignoreEvent = True
                 pbCurrentColor.BackColor = _palette.StartColor
+                _ignoreEvent = False
                 tbStatus.Text = "Palette loaded."
             Catch ex As Exception
                 MsgBox("Unable to load " & fileName & ".", MsgBoxStyle.Critical)
@@ -291,6 +292,7 @@ Partial Public Class frmPalette
             _lastCustomRows = _palette.Rows
             _lastCustomCols = _palette.Cols
         End If
+        TopMost = menuAlwaysOnTop.Checked
         If menuTheme_Standard.Checked Then
             SetSkin(frmPalette.Skin.Standard)
         ElseIf menuTheme_Black.Checked Then
