@@ -11,8 +11,7 @@ Public Module Dialogs
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                    If known.Contains(f) OrElse Not f.Modal Then Continue For
-                                   Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                   texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
+                                   texts.Add(MessageText(f))
                                    known.Add(f)
                                    If answer Is Nothing Then f.Close() Else answer(f)
                                Next
@@ -24,5 +23,11 @@ Public Module Dialogs
             t.Stop()
         End Try
         Return texts
+    End Function
+
+    ''' <summary>The text of Mono's message box, or the caption of any other dialog.</summary>
+    Public Function MessageText(ByVal f As Form) As String
+        Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(fi Is Nothing, f.Text, CStr(fi.GetValue(f)))
     End Function
 End Module

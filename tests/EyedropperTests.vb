@@ -6,12 +6,7 @@ Public Class EyedropperTests
         Dim target As New Form With {.BackColor = Color.FromArgb(200, 40, 90), .FormBorderStyle = FormBorderStyle.None,
                                      .StartPosition = FormStartPosition.Manual, .Location = New Point(10, 10), .Size = New Size(100, 100)}
         target.Show()
-        Dim window As New frmPalette(False)
-        window.Show()
-        For i As Integer = 1 To 10
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Next
+        Dim window As frmPalette = OpenWindow()
         Dim clicker = Threading.Tasks.Task.Run(Sub()
                                                    Threading.Thread.Sleep(1000)
                                                    Process.Start("xdotool", "mousemove 60 60 click 1").WaitForExit()
@@ -22,7 +17,7 @@ Public Class EyedropperTests
         Dim palette = window.Controls.Find("pnWhite", True).Single.Controls.OfType(Of LorvaFen.PaletteControl_new).Single
         Assert.Equal(target.BackColor.ToArgb, palette.StartColor.ToArgb)
         Assert.Equal(target.BackColor.ToArgb, CType(palette.ColorsList(palette.StartIndex), Color).ToArgb)
-        window.Dispose()
+        Shut(window)
         target.Dispose()
     End Sub
 End Class

@@ -17,8 +17,8 @@ Public Class FileMenuTests
         Dim opened = Application.OpenForms.OfType(Of frmPalette).Where(Function(f) f IsNot window).ToList
         Assert.Equal(before + 2, Application.OpenForms.OfType(Of frmPalette).Count)
         Assert.All(opened, Sub(f) Assert.Equal(17, Palette(f).ColorsList.Count))
-        opened.ForEach(Sub(f) f.Dispose())
-        window.Dispose()
+        opened.ForEach(AddressOf Shut)
+        Shut(window)
     End Sub
 
     <Fact>
@@ -38,7 +38,7 @@ Public Class FileMenuTests
         Next
         Assert.Equal(colours, Argbs(New LorvaFen.FileIO().Load(IO.Path.Combine(dir, "p.pal")).ColorsList))
         Assert.Equal("Palette Saved.", Part(Of TextBox)(window, "tbStatus").Text)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -65,13 +65,13 @@ Public Class FileMenuTests
                             If f.Controls.OfType(Of ComboBox).Any Then
                                 Choose(IO.Path.Combine(dir, "bad.pal"))(f)
                             Else
-                                shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                shown.Add(MessageText(f))
                                 f.Close()
                             End If
                         End Sub)
         Assert.Equal(kept, Argbs(Palette(window).ColorsList))
         Assert.Contains(shown, Function(t) t.StartsWith("Invalid File Format"))
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>

@@ -48,7 +48,7 @@ Public Module FormParts
         Return New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
     End Function
 
-    Public Sub Click(ByVal palette As LorvaFen.PaletteControl_new, ByVal at As Point, Optional ByVal release As Point? = Nothing)
+    Public Sub Click(ByVal palette As Control, ByVal at As Point, Optional ByVal release As Point? = Nothing)
         Raise(palette, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0))
         Dim up As Point = If(release, at)
         Raise(palette, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, up.X, up.Y, 0))
@@ -71,12 +71,40 @@ Public Module FormParts
         Next
     End Sub
 
+    ''' <summary>
+    ''' The Windows principal that My.Application's start gives the program, which the licence's
+    ''' registry writes ask for; the test runner's thread would otherwise have none.
+    ''' </summary>
+    Public Sub RunAsTheProgram()
+        Threading.Thread.CurrentPrincipal = New Security.Principal.WindowsPrincipal(Security.Principal.WindowsIdentity.GetCurrent())
+    End Sub
+
+    ''' <summary>Opens a palette window behind the licence; a message box on the way fails the test.</summary>
     Public Function OpenWindow() As frmPalette
-        Dim window As New frmPalette(False)
-        window.Show()
-        Settle()
+        RunAsTheProgram()
+        Dim window As frmPalette = Nothing
+        Dim shown = Dialogs.Dismiss(Sub()
+                                        window = New frmPalette(False)
+                                        window.Show()
+                                        Settle()
+                                    End Sub)
+        Assert.Equal(New String() {}, shown.ToArray)
         Return window
     End Function
+
+    ''' <summary>
+    ''' Disposes a window with the dialogs that it owns, then lets the finalizers run. Left to the
+    ''' end of the run, Mono finalizes owned dialogs after their owner's fonts, and flushes the
+    ''' licence's registry keys from two threads at once; both are reported as crashes.
+    ''' </summary>
+    Public Sub Shut(ByVal form As Form)
+        For Each owned As Form In form.OwnedForms
+            owned.Dispose()
+        Next
+        form.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 
     Public Function Argbs(ByVal colours As ArrayList) As Integer()
         Return colours.Cast(Of Color).Select(Function(c) c.ToArgb).ToArray

@@ -1,22 +1,9 @@
 Imports LorvaFen
 
-''' <summary>Test helper: presses, drags and releases the left button or a key as a user does.</summary>
-Public Class DragPalette
-    Inherits PaletteControl_new
-    Public Sub Drag(ByVal from As Point, ByVal [to] As Point)
-        OnMouseDown(New MouseEventArgs(MouseButtons.Left, 1, from.X, from.Y, 0))
-        OnMouseUp(New MouseEventArgs(MouseButtons.Left, 1, [to].X, [to].Y, 0))
-    End Sub
-End Class
-
 Public Class PaletteControlNewTests
-    Private Shared Function Centre(ByVal r As Rectangle) As Point
-        Return New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
-    End Function
-
     <Fact>
     Public Sub LayoutUndoRedoSwapAndSort()
-        Dim p As New DragPalette
+        Dim p As New PaletteControl_new
         Assert.Equal(17, p.ColorsList.Count)
         p.SetPaletteStyle(PaletteControl_new.pStyle.MxN, 2, 3, 20, 20, 1)
         Assert.Equal(6, p.ColorsList.Count)
@@ -28,7 +15,7 @@ Public Class PaletteControlNewTests
         Assert.Equal(6, p.ColorsList.Count)
 
         Dim before As ArrayList = p.ColorsList
-        p.Drag(Centre(p.Rect(0)), Centre(p.Rect(4)))
+        Click(p, Centre(p, 0), Centre(p, 4))
         Assert.Equal(before(4), p.ColorsList(0))
         Assert.Equal(before(0), p.ColorsList(4))
         p.Undo()
@@ -41,14 +28,14 @@ Public Class PaletteControlNewTests
 
     <Fact>
     Public Sub DropOutsideHandsOnTheDraggedColours()
-        Dim p As New DragPalette
+        Dim p As New PaletteControl_new
         Dim dropped As ArrayList = Nothing
         AddHandler p.PaletteControl_DropOutsideEvent, Sub(s, e) dropped = e.allColors
-        p.Drag(Centre(p.Rect(2)), New Point(-20, -20))
+        Click(p, Centre(p, 2), New Point(-20, -20))
         Assert.Equal({p.ColorsList(2)}, dropped.ToArray)
 
         p.SetSelectStatus_All(True)
-        p.Drag(Centre(p.Rect(2)), New Point(-20, -20))
+        Click(p, Centre(p, 2), New Point(-20, -20))
         Assert.Equal(p.ColorsList.Cast(Of Color).Select(Function(c) c.ToArgb).OrderBy(Function(c) c), dropped.Cast(Of Color).Select(Function(c) c.ToArgb).OrderBy(Function(c) c))
     End Sub
 
@@ -144,21 +131,6 @@ Public Class FileIOTests
     End Sub
 End Class
 
-''' <summary>Test helper: sends the legacy control the mouse and key events that a user makes.</summary>
-Public Class LegacyPalette
-    Inherits PaletteControl
-    Public Sub New(ByVal style As PaletteStyle)
-        MyBase.New(style, Color.Teal)
-    End Sub
-    Public Sub Drag(ByVal from As Point, ByVal [to] As Point)
-        OnMouseDown(New MouseEventArgs(MouseButtons.Left, 1, from.X, from.Y, 0))
-        OnMouseUp(New MouseEventArgs(MouseButtons.Left, 1, [to].X, [to].Y, 0))
-    End Sub
-    Public Sub Press(ByVal key As Keys)
-        OnKeyUp(New KeyEventArgs(key))
-    End Sub
-End Class
-
 Public Class LegacyPaletteControlTests
     <Fact>
     Public Sub LayoutsBuildTheirCells()
@@ -195,12 +167,12 @@ Public Class LegacyPaletteControlTests
 
     <Fact>
     Public Sub DragAndKeysMoveColours()
-        Dim p As New LegacyPalette(PaletteStyle.Slim)
+        Dim p As New PaletteControl(PaletteStyle.Slim, Color.Teal)
         Dim c0 As Color = CType(p.Cells.GetCell(0), Cell).cColor, c1 As Color = CType(p.Cells.GetCell(1), Cell).cColor
-        p.Press(Keys.Right)
+        Raise(p, "OnKeyUp", New KeyEventArgs(Keys.Right))
         Assert.Equal(c1, CType(p.Cells.GetCell(0, 0), Cell).cColor)
         Assert.Equal(c0, CType(p.Cells.GetCell(0, 1), Cell).cColor)
-        p.Drag(New Point(25, 5), New Point(5, 5))
+        Click(p, New Point(25, 5), New Point(5, 5))
         Assert.Equal(c0, CType(p.Cells.GetCell(0, 0), Cell).cColor)
     End Sub
 

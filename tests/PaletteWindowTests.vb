@@ -26,7 +26,7 @@ Public Class PaletteWindowTests
 
         Dialogs.Dismiss(Sub() Raise(box, "OnClick", EventArgs.Empty))
         Assert.Equal(chosen.ToArgb, box.BackColor.ToArgb)
-        window.Dispose()
+        Shut(window)
     End Sub
 End Class
 
@@ -63,7 +63,7 @@ Public Class PaletteEditingTests
         Assert.Equal(third, Argbs(Palette(window).ColorsList))
         Assert.False(redo.Enabled)
         Assert.True(undo.Enabled)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -86,7 +86,7 @@ Public Class PaletteEditingTests
         MenuItem(window, "menuMode_Standard").PerformClick()
         Assert.False(Palette(window).DuoColorMode)
         Assert.Equal(0.0, Palette(window).MinSaturation)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -114,7 +114,7 @@ Public Class PaletteEditingTests
         Assert.Equal({3, 6}, {Palette(window).Rows, Palette(window).Cols})
         Assert.Equal(18, Palette(window).ColorsList.Count)
         Assert.True(window.Width >= Palette(window).Width)
-        window.Dispose()
+        Shut(window)
     End Sub
 End Class
 
@@ -139,7 +139,7 @@ Public Class CellTests
 
         Dim shown = Dialogs.Dismiss(Sub() ContextItem(p, "ctxProperties").PerformClick())
         Assert.Contains("RGB" & vbTab & ": " & c.R & "," & c.G & "," & c.B, shown.Single)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -164,7 +164,7 @@ Public Class CellTests
 
         Click(p, Centre(p, 4), Centre(p, 12))
         Assert.Equal({after(12), after(4)}, {Argbs(p.ColorsList)(4), Argbs(p.ColorsList)(12)})
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -179,7 +179,7 @@ Public Class CellTests
         at = p.PointToScreen(Centre(p, 6))
         Xdotool("mousemove " & at.X & " " & at.Y & " click 1 key ctrl+v")
         Assert.Equal(Color.FromArgb(&H1A, &H2B, &H3C).ToArgb, CType(p.ColorsList(6), Color).ToArgb)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
@@ -199,6 +199,6 @@ Public Class CellTests
         Assert.Equal(1, window.SwatchCount)
         swatch.Close()
         Assert.Equal(0, window.SwatchCount)
-        window.Dispose()
+        Shut(window)
     End Sub
 End Class

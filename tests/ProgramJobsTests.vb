@@ -8,7 +8,7 @@ Public Class CommandLineAndSettingsTests
             Dim window As frmPalette = OpenWindow()
             Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb, Palette(window).StartColor.ToArgb)
             Assert.Equal(Color.FromArgb(10, 20, 30).ToArgb, Part(Of PictureBox)(window, "pbCurrentColor").BackColor.ToArgb)
-            window.Dispose()
+            Shut(window)
 
             Dim file As String = IO.Path.Combine(IO.Path.GetTempPath, "quabeza-cmdline.pal")
             Dim saved As New LorvaFen.PaletteControl_new
@@ -19,7 +19,7 @@ Public Class CommandLineAndSettingsTests
             window = OpenWindow()
             Assert.Equal(Argbs(saved.ColorsList), Argbs(Palette(window).ColorsList))
             Assert.Equal("Palette loaded.", Part(Of TextBox)(window, "tbStatus").Text)
-            window.Dispose()
+            Shut(window)
         Finally
             CommandLine("unused", "by", "the", "palette", "window")
         End Try
@@ -49,7 +49,7 @@ Public Class CommandLineAndSettingsTests
             Assert.False(MenuItem(window, "menuAutoHide").Checked)
             Assert.True(MenuItem(window, "menuTheme_Black").Checked)
             Assert.Equal(Color.FromArgb(51, 51, 51).ToArgb, window.BackColor.ToArgb)
-            window.Dispose()
+            Shut(window)
         Finally
             Settings.Forget()
         End Try
@@ -77,12 +77,13 @@ Public Class InfoMenuTests
                                                   f.Hide()
                                               End Sub)
                             Else
-                                messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                messages.Add(MessageText(f))
                                 f.Close()
                             End If
                         End Sub)
         Assert.NotNull(licence)
         Assert.False(licence.isReg)
+        licence.Dispose()
         Assert.StartsWith("Registration Details entered are invalid.", messages.Single)
 
         Dim status As TextBox = Part(Of TextBox)(window, "tbStatus")
@@ -90,12 +91,13 @@ Public Class InfoMenuTests
         Assert.Equal("gP3.0_User_Manual.pdf file not found.", status.Text)
         MenuItem(window, "menuCheckForUpdates").PerformClick()
         Assert.Equal("Unable to connect.", status.Text)
-        window.Dispose()
+        Shut(window)
     End Sub
 
     <Fact>
     Public Sub DoubleClickingAStaticPaletteOpensItInANewWindow()
         Dim shownPalette As New LorvaFen.PaletteControl_new With {.StaticPalette = True}
+        RunAsTheProgram()
         Dim window As New frmPalette(shownPalette)
         window.Show()
         Settle()
@@ -105,8 +107,8 @@ Public Class InfoMenuTests
         Dim opened As frmPalette = Application.OpenForms.OfType(Of frmPalette).Single(Function(f) f IsNot window)
         Assert.Equal(c.ToArgb, Palette(opened).StartColor.ToArgb)
         Assert.False(Palette(opened).StaticPalette)
-        opened.Dispose()
-        window.Dispose()
+        Shut(opened)
+        Shut(window)
     End Sub
 End Class
 
@@ -140,6 +142,6 @@ Public Class TestBenchTests
         Part(Of Button)(bench, "Button2").PerformClick()
         Dim wheel As Hashtable = CType(GetType(frmMain).GetField("pixelcolored", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bench), Hashtable)
         Assert.Equal(Color.White.ToArgb, CType(wheel(New Point(100, 100)), Color).ToArgb)
-        bench.Dispose()
+        Shut(bench)
     End Sub
 End Class

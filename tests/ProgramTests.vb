@@ -58,6 +58,7 @@ End Class
 Public Class StartTests
     <Fact>
     Public Sub LicenceRefusesRegistrationAndTrial()
+        RunAsTheProgram()
         Dim licence As New frmLicense(False)
         Assert.False(licence.isReg)
         Assert.Equal(-1, licence.isTrial)
@@ -67,11 +68,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub PaletteWindowOpensBehindTheLicenceWithAGeneratedPalette()
-        Dim window As New frmPalette(False)
-        window.Show()
-        Dim palette As LorvaFen.PaletteControl_new = window.Controls.Find("pnWhite", True).Single.Controls.OfType(Of LorvaFen.PaletteControl_new).Single
+        Dim window As frmPalette = OpenWindow()
+        Dim palette As LorvaFen.PaletteControl_new = FormParts.Palette(window)
         Assert.Equal(17, palette.ColorsList.Count)
         Assert.True(palette.ColorsList.Cast(Of Color).Select(Function(c) c.ToArgb).Distinct.Count > 10)
-        window.Dispose()
+        Shut(window)
     End Sub
 End Class
