@@ -79,6 +79,7 @@ Public Class PaletteEditingTests
             Assert.InRange(s, 0.7, 1.0)
         Next
         MenuItem(window, "menu4patch").PerformClick()
+        MenuItem(window, "menuMode_DuoColors").Visible = True
         MenuItem(window, "menuMode_DuoColors").PerformClick()
         Assert.True(Palette(window).DuoColorMode)
         Assert.Equal(LorvaFen.PaletteControl_new.pStyle.patch16, Palette(window).Style)
@@ -96,6 +97,7 @@ Public Class PaletteEditingTests
         For Each item In {"menu4patch", "menuSlim", "menuHuge", "menu16patch"}
             MenuItem(window, item).PerformClick()
             sizes.Add(window.Size)
+            Assert.Equal(window.ClientSize.Width, Part(Of Panel)(window, "pnWhite").Width)
         Next
         Assert.Equal(LorvaFen.PaletteControl_new.pStyle.patch16, Palette(window).Style)
         Assert.Equal(sizes(0), sizes(3))
@@ -104,6 +106,7 @@ Public Class PaletteEditingTests
         Assert.Equal({17, 5, 17, 17, 1}, {Palette(window).Rows, Palette(window).Cols, Palette(window).cWidth, Palette(window).cHeight, Palette(window).cGap})
         Assert.Equal(85, Palette(window).ColorsList.Count)
 
+        MenuItem(window, "menuCustom").Visible = True
         Dialogs.Dismiss(Sub() MenuItem(window, "menuCustom").PerformClick(),
                         Sub(f)
                             Dim boxes = f.Controls.OfType(Of ctlValueBox).ToList

@@ -34,6 +34,7 @@ Public Class CommandLineAndSettingsTests
             MenuItem(window, "menuShowHSB").PerformClick()
             MenuItem(window, "menuAlwaysOnTop").PerformClick()
             MenuItem(window, "menuAutoHide").PerformClick()
+            MenuItem(window, "menuTheme").Visible = True
             MenuItem(window, "menuTheme_Black").PerformClick()
             Click(Palette(window), Centre(Palette(window), 7))
             Dim c As Color = CType(Palette(window).ColorsList(7), Color)

@@ -249,6 +249,10 @@ Partial Public Class frmPalette
 
     Private Sub frmPalette_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         StartPosition = FormStartPosition.CenterScreen
+        menuTheme.Visible = False
+        menuCustom.Visible = False
+        menuMode_DuoColors.Visible = False
+        menuEdit_3.Visible = False
         sldC.Location = trackC.Location
         sldL.Location = trackL.Location
         sldC.Width = trackC.Width

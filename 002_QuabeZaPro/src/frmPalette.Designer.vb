@@ -795,7 +795,6 @@ Partial Class frmPalette
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.AutoSize = True
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(MINWIDTH, 420)
         Me.Controls.Add(Me.pnWhite)
