@@ -32,6 +32,8 @@ Public Class ConversionTests
         Dim ri, gi, bi As Integer
         gc.RGBtoHSL(Color.FromArgb(0, 0, 255), h, s, L)
         Assert.Equal({240.0, 1.0, 0.5}, {h, s, L})
+        gc.RGBtoHSL(Color.White, h, s, L)
+        Assert.Equal({0.0, 0.0, 1.0}, {h, s, L})
         gc.HSLtoRGB(0, 1, 0.5, ri, gi, bi)
         Assert.Equal({255, 0, 0}, {ri, gi, bi})
 
@@ -94,6 +96,10 @@ Public Class GeneratorTests
             Assert.True(Distance(list.GetCell(i).cColor, Color.SteelBlue) < 150)
             Assert.NotEqual(Color.Black.ToArgb, list.GetCell(i).cColor.ToArgb)
         Next
+        For Each c As Cell In list.Values
+            c.isLocked = True
+        Next
+        Assert.True(Threading.Tasks.Task.Run(Sub() gc.GenerateColor(Color.SteelBlue, 10, 10, list, 0, 0)).Wait(10000), "all cells locked")
     End Sub
 
     <Fact>
@@ -148,5 +154,10 @@ Public Class GeneratorTests
         Dim packed = found.Cast(Of Integer()).Select(Function(c) c(0) << 16 Or c(1) << 8 Or c(2)).ToList
         Assert.Contains(&HFC0000, packed)
         Assert.Contains(&HFC, packed)
+
+        Using photo As New Bitmap(3000, 3000)
+            Graphics.FromImage(photo).Clear(Color.White)
+            Assert.Contains(New Integer() {252, 252, 252, 0}, New Pic2Color().BitmapToRGBIntegerArray(photo, 8).Cast(Of Integer()))
+        End Using
     End Sub
 End Class

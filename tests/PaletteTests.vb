@@ -24,6 +24,16 @@ Public Class PaletteControlNewTests
         p.SortBy(PaletteControl_new.SortByValues.R)
         Dim reds = p.ColorsList.Cast(Of Color).Select(Function(c) CInt(c.R)).ToList
         Assert.Equal(reds.OrderBy(Function(r) r), reds)
+
+        Dim filled As Integer() = Argbs(p.ColorsList)
+        p.GenerateColors_LinearInBetweenRGB(Color.Black, Color.White, 4)
+        Assert.Equal(4, p.ColorsList.Count)
+        p.Undo()
+        Assert.Equal(filled, Argbs(p.ColorsList))
+
+        p.DuoColorMode = True
+        Assert.Equal(PaletteControl_new.pStyle.patch16, p.Style)
+        Assert.Equal(p.Rect(p.StartIndex), Part(Of Panel)(p, "pnDuoColors").Bounds)
     End Sub
 
     <Fact>
@@ -64,9 +74,11 @@ Public Class FileIOTests
     Public Sub XmlPalRoundTrips()
         Dim p As New PaletteControl_new
         p.SetPaletteStyle(PaletteControl_new.pStyle.MxN, 3, 4, 25, 20, 2)
-        Dim file As String = PathOf("round.pal")
+        Dim file As String = PathOf("round & copy.pal")
         Assert.Equal(file, p.gcFileIO.SaveAs(p, file, PaletteControl_new.FileIOFormat.QUABEZA_3_PAL))
-        Dim loaded As PaletteControl_new = p.gcFileIO.Load(file)
+        Assert.Equal("", p.gcFileIO.SaveAs(p, PathOf("v2.pal"), PaletteControl_new.FileIOFormat.QUABEZA_2_PAL))
+        Dim loaded As PaletteControl_new = Nothing
+        Assert.Empty(Dialogs.Dismiss(Sub() loaded = p.gcFileIO.Load(file)))
         Assert.Equal(PaletteControl_new.pStyle.MxN, loaded.Style)
         Assert.Equal({3, 4, 25, 20, 2}, {loaded.Rows, loaded.Cols, loaded.cWidth, loaded.cHeight, loaded.cGap})
         Assert.Equal(p.ColorsList.Cast(Of Color).Select(Function(c) c.ToArgb), loaded.ColorsList.Cast(Of Color).Select(Function(c) c.ToArgb))
@@ -91,6 +103,19 @@ Public Class FileIOTests
         IO.File.WriteAllText(file, "not a palette")
         Dim loaded As PaletteControl_new = Nothing
         Dim shown = Dialogs.Dismiss(Sub() loaded = New FileIO().Load(file))
+        Assert.Null(loaded)
+        Assert.Contains(shown, Function(t) t.StartsWith("Error deserializating"))
+
+        Dim table As New Hashtable From {{"layout", PaletteStyle.Patch16}, {"note", New Version(1, 0)}}
+        For Each c As Cell In New PaletteControl(PaletteStyle.Patch16, Color.Olive).Cells.Values
+            table.Add(c.Rect.Location.ToString, c)
+        Next
+        Using s As New IO.FileStream(file, IO.FileMode.Create)
+            Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            formatter.Serialize(s, table)
+        End Using
+        loaded = Nothing
+        shown = Dialogs.Dismiss(Sub() loaded = New FileIO().Load(file))
         Assert.Null(loaded)
         Assert.Contains(shown, Function(t) t.StartsWith("Error deserializating"))
     End Sub
@@ -119,6 +144,10 @@ Public Class FileIOTests
         Dim gpl As String() = IO.File.ReadAllLines(PathOf("p.gpl"))
         Assert.Equal("GIMP Palette", gpl(0))
         Assert.Equal(String.Format("{0,3} {1,3} {2,3}" & vbTab & "Color1", c1.R, c1.G, c1.B), gpl(5))
+
+        p.SetPaletteStyle(PaletteControl_new.pStyle.MxN, 10, 13, 5, 5, 0)
+        fio.SaveAs(p, PathOf("big.aco"), PaletteControl_new.FileIOFormat.ADOBE_ACO)
+        Assert.Equal({0, 1, 0, 130}, IO.File.ReadAllBytes(PathOf("big.aco")).Take(4).Select(Function(b) CInt(b)).ToArray)
 
         Dim signatures As New Dictionary(Of PaletteControl_new.FileIOFormat, String) From {
             {PaletteControl_new.FileIOFormat.IMAGE_BMP, "424D"}, {PaletteControl_new.FileIOFormat.IMAGE_PNG, "89504E47"},
@@ -169,6 +198,7 @@ Public Class LegacyPaletteControlTests
     Public Sub DragAndKeysMoveColours()
         Dim p As New PaletteControl(PaletteStyle.Slim, Color.Teal)
         Dim c0 As Color = CType(p.Cells.GetCell(0), Cell).cColor, c1 As Color = CType(p.Cells.GetCell(1), Cell).cColor
+        Assert.Null(New CellList().GetCell(0, 0))
         Raise(p, "OnKeyUp", New KeyEventArgs(Keys.Right))
         Assert.Equal(c1, CType(p.Cells.GetCell(0, 0), Cell).cColor)
         Assert.Equal(c0, CType(p.Cells.GetCell(0, 1), Cell).cColor)
@@ -196,6 +226,11 @@ Public Class LegacyPaletteControlTests
         Dim aco As Byte() = IO.File.ReadAllBytes(IO.Path.Combine(dir, "p.aco"))
         Assert.Equal({0, 1, 0, 5, 0, 0, colours(0).R, colours(0).R}, aco.Take(8).Select(Function(b) CInt(b)).ToArray)
 
+        Dim huge As New PaletteControl(PaletteStyle.Huge, Color.Teal)
+        huge.toACO(IO.Path.Combine(dir, "p.aco"))
+        Assert.Equal({0, 1, 1, 254}, IO.File.ReadAllBytes(IO.Path.Combine(dir, "p.aco")).Take(4).Select(Function(b) CInt(b)).ToArray)
+
+        p.toRhino3Palette(IO.Path.Combine(dir, "p.txt"), "teal")
         p.toRhino3Palette(IO.Path.Combine(dir, "p.txt"), "teal")
         Assert.Equal(5, IO.File.ReadAllLines(IO.Path.Combine(dir, "p.txt")).Count(Function(l) l.StartsWith("teal_")))
 

@@ -63,6 +63,16 @@ Public Class PaletteEditingTests
         Assert.Equal(third, Argbs(Palette(window).ColorsList))
         Assert.False(redo.Enabled)
         Assert.True(undo.Enabled)
+
+        Dim handle As PictureBox = Part(Of PictureBox)(slider, "pbHandle")
+        Raise(handle, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Raise(handle, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 1, slider.Width, 0, 0))
+        Assert.Equal(100, Palette(window).dC)
+        Raise(Part(Of Panel)(slider, "pnSliderLine"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, slider.Width - 2, 2, 0))
+        Assert.Equal(slider.SliderMaximum, slider.SliderValue)
+        slider.SliderMinimum = 10
+        slider.SliderValue = 10
+        Assert.Equal(0, handle.Left)
         Shut(window)
     End Sub
 
@@ -84,9 +94,27 @@ Public Class PaletteEditingTests
         Assert.True(Palette(window).DuoColorMode)
         Assert.Equal(LorvaFen.PaletteControl_new.pStyle.patch16, Palette(window).Style)
         Assert.True(Part(Of Panel)(Palette(window), "pnDuoColors").Visible)
+        MenuItem(window, "menuLayout").ShowDropDown()
+        MenuItem(window, "menuLayout").HideDropDown()
+
+        Dim first As Panel = Part(Of Panel)(Palette(window), "pnColor1")
+        Dim colour As Color = first.BackColor
+        Dim member = Function(name As String) Palette(window).GetType.GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Palette(window))
+        CType(member("ctxDuoColor"), ContextMenuStrip).Tag = 1
+        Dim cancel = Threading.Tasks.Task.Run(Sub()
+                                                  Threading.Thread.Sleep(1000)
+                                                  Process.Start("xdotool", "click 3").WaitForExit()
+                                              End Sub)
+        CType(member("ctxDuo_PickColor"), ToolStripMenuItem).PerformClick()
+        cancel.Wait()
+        Assert.Equal(colour, first.BackColor)
+
         MenuItem(window, "menuMode_Standard").PerformClick()
         Assert.False(Palette(window).DuoColorMode)
         Assert.Equal(0.0, Palette(window).MinSaturation)
+        MenuItem(window, "menuLayout").ShowDropDown()
+        Assert.True(MenuItem(window, "menuCustom").Enabled)
+        MenuItem(window, "menuLayout").HideDropDown()
         Shut(window)
     End Sub
 

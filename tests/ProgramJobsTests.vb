@@ -143,6 +143,11 @@ Public Class TestBenchTests
         Part(Of Button)(bench, "Button2").PerformClick()
         Dim wheel As Hashtable = CType(GetType(frmMain).GetField("pixelcolored", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bench), Hashtable)
         Assert.Equal(Color.White.ToArgb, CType(wheel(New Point(100, 100)), Color).ToArgb)
+        Dim panel As Panel = Part(Of Panel)(bench, "Panel2")
+        Using shot As New Bitmap(panel.Width, panel.Height)
+            panel.DrawToBitmap(shot, New Rectangle(Point.Empty, panel.Size))
+            Assert.Equal(CType(wheel(New Point(150, 100)), Color).ToArgb, shot.GetPixel(150, 100).ToArgb)
+        End Using
         Shut(bench)
     End Sub
 End Class

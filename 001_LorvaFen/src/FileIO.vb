@@ -57,6 +57,7 @@ Public Class FileIO
                     _htColors.Add(sKey, Color.FromArgb(CByte(sR), CByte(sG), CByte(sB)))
                 End If
             End While
+            reader.Close()
 
         Catch exc As Exception
             Throw New Exception("[Error] Unable to retrieve Color Names from File." & vbCr & exc.ToString)
@@ -92,6 +93,7 @@ Public Class FileIO
                 End If
                 If cnt < 255 Then cnt += 1
             End While
+            reader.Close()
 
         Catch exc As Exception
             Throw New Exception("[Error] Unable to retrieve ASE Byte Values from File." & vbCr & exc.ToString)
@@ -179,6 +181,7 @@ Public Class FileIO
         'save in the chosen format
         Select Case FileFormat
             Case PaletteControl_new.FileIOFormat.QUABEZA_2_PAL
+                Return ""
             Case PaletteControl_new.FileIOFormat.QUABEZA_3_PAL
                 savePalAsXML(Palette.ColorsList, Palette.ColorNamesList, Palette.IsLockedList, FileName, "", DataToSave)
             Case PaletteControl_new.FileIOFormat.ADOBE_ACO
@@ -196,21 +199,22 @@ Public Class FileIO
             Case PaletteControl_new.FileIOFormat.IMAGE_PNG
                 SaveToImage(Palette, FileName, ImageFormat.Png)
             Case PaletteControl_new.FileIOFormat.IMAGE_LIST
+                Return ""
             Case Else
                 Return ""
         End Select
-        ' The file name is returned for every handled format; "" means nothing was saved.
-        Return FileName
+        ' The file name is returned for every saved format; "" means nothing was saved.
+        Return _FileName
     End Function
 
     Friend Function writeElementXML(ByVal tag As String, ByVal value As String) As String
         '<tag>value</tag>
-        Return "<" & tag & ">" & value & "</" & tag & ">"
+        Return "<" & tag & ">" & System.Security.SecurityElement.Escape(value) & "</" & tag & ">"
     End Function
 
     ''' <summary>
     ''' Builds the whole document as one string and writes it in a single call. Write errors are
-    ''' shown in a message box and not rethrown.
+    ''' shown in a message box and not rethrown; SaveAs then returns "".
     ''' </summary>
     Friend Sub savePalAsXML(ByVal ColorsList As ArrayList, ByVal ColorNamesList As ArrayList, ByVal IsLockedList As ArrayList, ByVal fileName As String, ByVal authorName As String, ByVal DataToSave As FileDataToSave)
         Dim g As New LorvaFen
@@ -314,13 +318,14 @@ Public Class FileIO
 
         'write it
         Try
-            Dim sw As New StreamWriter(fileName)
+            Dim sw As New StreamWriter(fileName, False, Encoding.GetEncoding("ISO-8859-1"))
             With sw
                 .Write(h)
                 .Close()
             End With
         Catch ex As Exception
             MsgBox("FileIO Error: " & ex.ToString, MsgBoxStyle.Critical)
+            _FileName = ""
         End Try
 
     End Sub
@@ -514,6 +519,7 @@ Public Class FileIO
         'open file
         Dim OutputFileNumber As Integer
         OutputFileNumber = FreeFile()
+        IO.File.Delete(fileName)
         FileOpen(OutputFileNumber, fileName, OpenMode.Binary)
 
         'create Unicode string encoder
@@ -632,18 +638,17 @@ Public Class FileIO
 
     Friend Function FlipWord(ByVal inWord As Integer) As Int16
         Dim z As Int16
-        ' Only the low 7 bits of the low byte are kept, which caps the result at 127<<8 Or 255 =
-        ' 32767, so the Int16 conversion cannot overflow. FilePut writes shorts low byte first, so
-        ' swapping here gives big-endian bytes on disk. Example: 3 becomes &H0300, written as 00
-        ' 03.
-        z = CType((inWord And &H7F) << 8 Or ((inWord And &HFF00) >> 8), Int16)
+        ' The two low bytes are swapped and read back as an Int16, so 128 or more keeps its top
+        ' bit. FilePut writes shorts low byte first, so swapping here gives big-endian bytes on
+        ' disk. Example: 3 becomes &H0300, written as 00 03.
+        z = BitConverter.ToInt16(BitConverter.GetBytes((inWord And &HFF) << 8 Or ((inWord And &HFF00) >> 8)), 0)
         Return z
     End Function
 
     Friend Sub SavePalToASE(ByVal colors As ArrayList, ByVal Filename As String)
         Try
             'open Filename
-            Dim fs As New FileStream(Filename, FileMode.OpenOrCreate)
+            Dim fs As New FileStream(Filename, FileMode.Create)
 
             'prep headers
             Dim aryASE(3) As Byte 'ASE Header 'ASEF' filetype tag
@@ -719,6 +724,7 @@ Public Class FileIO
 
         'draw this Palette to the Image
         Palette.Repaint(img, False, False)
+        img.Dispose()
         'save off img
         bmp.Save(out, format)
         bmp.Dispose()

@@ -131,9 +131,9 @@ Public Class CellList
 
         newCell = New Cell(l, r, -1)
         a = New ArrayList
-        ' A row below zero on cell 0 means grid positions were never assigned. Cells are expected
-        ' to be indexed 0 to Count-1.
-        If (GetCell(0).row < 0) Then
+        ' No cell 0, or a row below zero on it, means grid positions were never assigned. Cells are
+        ' expected to be indexed 0 to Count-1.
+        If GetCell(0) Is Nothing OrElse GetCell(0).row < 0 Then
             Return Nothing
         End If
         For i As Integer = 0 To Me.Count - 1

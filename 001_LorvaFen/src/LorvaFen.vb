@@ -410,8 +410,8 @@ Public Class LorvaFen
             MsgBox("no h")
         End If
         L = (tMax + tMin) / 2
-        ' At L = 0 the 2·L divisor would be zero.
-        If L = 0.0 Then
+        ' At L = 0 or 1 (black or white) the divisor would be zero.
+        If L = 0.0 Or L = 1.0 Then
             S = 0
         ElseIf (L > 0 And L <= 0.5) Then
             S = (tMax - tMin) / (2 * L)
@@ -730,8 +730,8 @@ Public Class LorvaFen
         a = (aMax + aMin) / 2
         b = (bMax + bMin) / 2
         dL_intersection = (LMax - LMin) / 2
-        ' The chroma radius comes only from the a-axis span, and the b span is not used.
-        dC_intersection = (aMax - aMin) / 2
+        ' The chroma radius is the smaller of the a and b half-spans.
+        dC_intersection = Math.Min(aMax - aMin, bMax - bMin) / 2
         Return getRandColorInCyl_autoIncrementBySuccessRate(L, a, b, dL_intersection, dC_intersection, cells)
     End Function
 
@@ -794,7 +794,7 @@ Public Class LorvaFen
                         newA = a
                         newB = b
                         r = Rnd()
-                        Angle_random = Rnd() * 6.18
+                        Angle_random = Rnd() * 2 * Math.PI
                         newL = _L_ - dL + 2 * Rnd() * dL
                         newA = newA + r * dC * Math.Cos(Angle_random)
                         newB = newB + r * dC * Math.Sin(Angle_random)
@@ -810,6 +810,8 @@ Public Class LorvaFen
                 End If
 
             Next
+            ' Every cell locked, or no cells: nothing was added to change.
+            If change = 0.0 Then Exit Do
             If dC < dL Then
                 dC += 10
             Else
@@ -866,7 +868,7 @@ Public Class LorvaFen
                         newA = A
                         newB = B
                         r = Rnd()
-                        Angle_random = Rnd() * 6.18
+                        Angle_random = Rnd() * 2 * Math.PI
                         newL = _L_ - dL + 2 * Rnd() * dL
                         newA = newA + r * dC * Math.Cos(Angle_random)
                         newB = newB + r * dC * Math.Sin(Angle_random)
@@ -927,7 +929,7 @@ Public Class LorvaFen
                         newA = A
                         newB = B
                         r = Rnd()
-                        Angle_random = Rnd() * 6.18
+                        Angle_random = Rnd() * 2 * Math.PI
                         newL = _L_ - dL + 2 * Rnd() * dL
                         newA = newA + r * dC * Math.Cos(Angle_random)
                         newB = newB + r * dC * Math.Sin(Angle_random)
@@ -984,12 +986,11 @@ Public Class LorvaFen
         Do
             x += 1
             r = Rnd()
-            Angle_random = Rnd() * 6.18
-            ' Offsets build on each other: newL, newA and newB are never reset to the inputs, so
-            ' each retry moves on from the last failed point rather than from the start.
-            newL = newL - dL + 2 * Rnd() * dL
-            newA += r * dC * Math.Cos(Angle_random)
-            newB += r * dC * Math.Sin(Angle_random)
+            Angle_random = Rnd() * 2 * Math.PI
+            ' Each retry starts again from the inputs, so the point stays within dL and dC of them.
+            newL = L - dL + 2 * Rnd() * dL
+            newA = A + r * dC * Math.Cos(Angle_random)
+            newB = B + r * dC * Math.Sin(Angle_random)
             If x > tryCount Then Return False
         Loop While Not CIEtoRGB(newL, newA, newB, _newColor)
         L = newL : A = newA : B = newB

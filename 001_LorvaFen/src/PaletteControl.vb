@@ -282,7 +282,7 @@ Partial Public Class PaletteControl
     ''' <remarks></remarks>
     Public Function Clone() As PaletteControl
         Dim p As New PaletteControl(Me.Style, Me.pColor)
-        p._Cells = Me._Cells
+        p._Cells = Me._Cells.Clone()
         Return p
     End Function
 
@@ -485,9 +485,9 @@ Partial Public Class PaletteControl
     ''' </summary>
     ''' <remarks></remarks>
     Public Function Repaint() As Graphics
-        Dim g As Graphics = Me.CreateGraphics
-        Dim gImage As Graphics = Me.CreateGraphics
-        Return Me.Repaint(g)
+        Using g As Graphics = Me.CreateGraphics, gImage As Graphics = Me.CreateGraphics
+            Return Me.Repaint(g)
+        End Using
     End Function
 
     ''' <summary>
@@ -499,7 +499,9 @@ Partial Public Class PaletteControl
     Private Function Repaint(ByVal g As Graphics) As Graphics
         For Each k As String In Me._Cells.Keys
             Dim c As Cell = Me._Cells.Item(k)
-            g.FillRectangle(New SolidBrush(c.cColor), c.Rect)
+            Using b As New SolidBrush(c.cColor)
+                g.FillRectangle(b, c.Rect)
+            End Using
         Next
 
         'Draw the current color selection border
@@ -654,6 +656,7 @@ Partial Public Class PaletteControl
                 End If
                 g.DrawEllipse(pi, rec)
             End If
+            pi.Dispose()
         Next
         Return g
     End Function
@@ -838,7 +841,7 @@ Partial Public Class PaletteControl
         End If
 
         Dim s1 As New System.IO.FileStream(filename, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim f1 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        Dim f1 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New PaletteFileBinder}
         Dim h As New Hashtable
         Try
             'NOTE : The deserialization will only load objects with the same name/namespace of the current assembly.
@@ -846,6 +849,7 @@ Partial Public Class PaletteControl
             h = f1.Deserialize(s1)
         Catch ex As Exception
             MsgBox("Error deserializating." & Chr(13) & ex.ToString)
+            s1.Close()
             Return False
         End Try
 
@@ -860,10 +864,9 @@ Partial Public Class PaletteControl
         If Me.Style = PaletteStyle.CustomMxN Then
             If h.Contains("size") Then Me.CellSize = h.Item("size")
 
-            'Gaps are fixed for Custom.
             If h.Contains("rows") Then Me.CellsRow = h.Item("rows")
             If h.Contains("cols") Then Me.CellsColumn = h.Item("cols")
-            If h.Contains("gaps") Then Me.Gaps = h.Item("gaps")
+            If h.Contains("gap") Then Me.Gaps = h.Item("gap")
             '> Custom layout will fire the event.
             '> Custom parameter must be loaded BEFORE loading the cells.
         End If
@@ -885,6 +888,18 @@ Partial Public Class PaletteControl
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Lets a palette file name only the types that saveToFile writes, so loading a file can't
+    ''' create any other object.
+    ''' </summary>
+    Private Class PaletteFileBinder : Inherits System.Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Type.GetType(typeName & ", " & assemblyName)
+            If t IsNot Nothing AndAlso (t.IsPrimitive Or Array.IndexOf(New Type() {GetType(String), GetType(Hashtable), GetType(Cell), GetType(PaletteStyle), GetType(Color), GetType(Rectangle), GetType(Size)}, t) >= 0) Then Return t
+            Throw New System.Runtime.Serialization.SerializationException("Not a palette file type: " & typeName)
+        End Function
+    End Class
 
     ''' <summary>
     ''' Returs or sets the cells of the palette.
@@ -915,6 +930,7 @@ Partial Public Class PaletteControl
         g.Clear(Color.White)
         Me._Current = Nothing
         Me.Repaint(g)
+        g.Dispose()
 
         bmp.Save(out, format)
         Me._Current = current
@@ -943,6 +959,7 @@ Partial Public Class PaletteControl
         System.Console.WriteLine("Exporting into file " & path)
 
         Dim line As String
+        IO.File.Delete(path)
         For Each c As Cell In Me._Cells.Values
             line = name & "_" & idx & "," & c.cColor.R & "," & c.cColor.G & "," & c.cColor.B & Environment.NewLine
             Console.WriteLine("Exporting ... " & line)
@@ -977,7 +994,7 @@ Partial Public Class PaletteControl
         Dim i, idx As Integer
         idx = 1
         Do
-            i = idx Mod Me._Cells.Count
+            i = (idx - 1) Mod Me._Cells.Count
             line = "    <Color RGB=""" & CType(Me._Cells.GetCell(i), Cell).getColorHexRGB() & """>" & Environment.NewLine
             IO.File.AppendAllText(path, line)
             line = "        <Optical Ambient=""" & optAmb & """ Transparency=""" & optTran & """ Diffuse=""" & optDif & """ Specularity=""" & optSpe & """ Shininess=""" & optShi & """ Emission=""" & optEmi & """/>" & Environment.NewLine
@@ -1000,6 +1017,7 @@ Partial Public Class PaletteControl
 
         Dim byteCode As Short
         Dim vFile As Integer = FreeFile()
+        IO.File.Delete(fileName)
         FileOpen(vFile, fileName, OpenMode.Binary)
 
         'Write the Color File Version Number:
@@ -1078,7 +1096,7 @@ Partial Public Class PaletteControl
 
     Private Function FlipWord(ByVal inWord As Integer) As Short
 
-        FlipWord = CShort((inWord And &H7F) * &H100 Or ((inWord And &HFF00) \ &H100 And &HFF))
+        FlipWord = BitConverter.ToInt16(BitConverter.GetBytes((inWord And &HFF) * &H100 Or ((inWord And &HFF00) \ &H100 And &HFF)), 0)
 
     End Function
 
@@ -1103,8 +1121,11 @@ Partial Public Class PaletteControl
 
             c = Color.White
             p = Color.Gray
-            g.FillRectangle(New SolidBrush(c), r)
-            g.FillRectangle(New SolidBrush(p), ri)
+            Using bc As New SolidBrush(c), bp As New SolidBrush(p)
+                g.FillRectangle(bc, r)
+                g.FillRectangle(bp, ri)
+            End Using
+            g.Dispose()
         End If
     End Sub
 

@@ -259,6 +259,7 @@ Public Class PaletteControl_new
         ' and cell sizes are validated and used only for MxN; the patch styles ignore them and
         ' reset the control to 320x240.
         Console.WriteLine("Setting Palette Style")
+        Dim oldStyle As pStyle = _Style
         Snap()
         Me.CreateGraphics.Clear(Color.White)
         If (newRows <= 0 Or newColumns <= 0 Or newCellWidth <= 0 Or newCellHeight <= 0 Or newCellGap < 0) And NewStyle = pStyle.MxN Then
@@ -283,7 +284,7 @@ Public Class PaletteControl_new
             Console.WriteLine("To Style - " & _Style.ToString)
             MakePalette()
         End If
-        RaiseEvent PaletteControl_LayoutChangeEvent(_Style, NewStyle)
+        RaiseEvent PaletteControl_LayoutChangeEvent(oldStyle, NewStyle)
     End Sub
     ''' <summary>
     ''' Temporarily refits the control into bmWidth x bmHeight, paints without lock marks or
@@ -302,6 +303,7 @@ Public Class PaletteControl_new
 
             Dim mGraphic = Graphics.FromImage(tBitmap)
             Repaint(mGraphic, False, False)
+            mGraphic.Dispose()
             ResizeToScale(tWidth, tHeight)
             Return tBitmap
         End Get
@@ -344,6 +346,7 @@ Public Class PaletteControl_new
         _RedoCellList.Insert(0, tStruct)
         _UndoCellList.RemoveAt(0)
         RaiseEvent PaletteControl_RedoEnabledEvent(Nothing, _RedoCellList.Count)
+        RaiseEvent PaletteControl_UndoEnabledEvent(Nothing, _UndoCellList.Count)
 
         ' The history structure has no style field, so the style is taken from the restored cell
         ' list.
@@ -393,6 +396,7 @@ Public Class PaletteControl_new
         _UndoCellList.Insert(0, tStruct)
         _RedoCellList.RemoveAt(0)
         RaiseEvent PaletteControl_UndoEnabledEvent(Nothing, _UndoCellList.Count)
+        RaiseEvent PaletteControl_RedoEnabledEvent(Nothing, _RedoCellList.Count)
 
         _Style = _Cells.Style
         RaiseEvent PaletteControl_LayoutChangeEvent(_Style, _Cells.Style)
@@ -442,6 +446,7 @@ Public Class PaletteControl_new
             Return _DuoColors
         End Get
         Set(ByVal value As Boolean)
+            If value AndAlso _Style <> pStyle.patch16 Then SetPaletteStyle(pStyle.patch16)
             _DuoColors = value
             If _DuoColors = True Then
                 With pnDuoColors
@@ -793,7 +798,6 @@ Public Class PaletteControl_new
         ' The result must hold exactly IntervalCount colours. The palette then becomes one row of
         ' IntervalCount 30px cells with no gap, e.g. 5 colours give a 150x30 control.
         If colorsList.Count = 0 Or colorsList Is Nothing Or Not colorsList.Count = IntervalCount Then Exit Sub
-        _Cells = New CellList_new(pStyle.MxN)
         SetPaletteStyle(pStyle.MxN, 1, IntervalCount, 30, 30)
         For tIdx = 0 To _Cells.Count - 1
             _Cells(tIdx).cColor = colorsList(tIdx)
@@ -807,12 +811,13 @@ Public Class PaletteControl_new
     ''' A static palette never shows lock marks.
     ''' </summary>
     Public Function Repaint(ByVal drawLockStatus As Boolean, ByVal drawSelectedCellBorder As Boolean) As Graphics
-        Dim g As Graphics = Me.CreateGraphics
-        If _staticPalette Then
-            Return Repaint(g, False, drawSelectedCellBorder)
-        Else
-            Return Repaint(g, drawLockStatus, drawSelectedCellBorder)
-        End If
+        Using g As Graphics = Me.CreateGraphics
+            If _staticPalette Then
+                Return Repaint(g, False, drawSelectedCellBorder)
+            Else
+                Return Repaint(g, drawLockStatus, drawSelectedCellBorder)
+            End If
+        End Using
     End Function
     ''' <summary>
     ''' Every index from 0 to Count-1 must exist in the cell list, or an exception is raised.
@@ -837,7 +842,9 @@ Public Class PaletteControl_new
 
                 ''
                 '' Draw Cells
-                g.FillRectangle(New SolidBrush(tCell.cColor), tCell.cRect)
+                Using cellBrush As New SolidBrush(tCell.cColor)
+                    g.FillRectangle(cellBrush, tCell.cRect)
+                End Using
                 Dim thisPen As New Pen(highlightColor, 1)
 
                 If drawLockStatus = True Then
@@ -922,7 +929,9 @@ Public Class PaletteControl_new
                         g.DrawRectangle(thisPen2, R)
 
                     End If
+                    thisPen2.Dispose()
                 End If
+                thisPen.Dispose()
 
             Next i
 
@@ -1394,6 +1403,7 @@ Public Class PaletteControl_new
         If _DraggedPoint = Nothing Or Me.Cursor = Cursors.SizeAll Then Exit Sub
         Dim g As Graphics = Me.CreateGraphics
         g.DrawEllipse(Pens.White, e.X, e.Y, 3, 3)
+        g.Dispose()
     End Sub
     ''' <summary>
     ''' Right-click selects the cell under the pointer unless it is already selected, so the context
@@ -1564,6 +1574,7 @@ Public Class PaletteControl_new
         Dim cColor As Drawing.Color
         Dim tR, tG, tB As Byte
         If ColorPicker.PickColor(tR, tG, tB) Then cColor = Color.FromArgb(tR, tG, tB)
+        If cColor = Nothing Then Exit Sub
 
         If ctxDuoColor.Tag = 1 Then
             pnColor1.BackColor = cColor

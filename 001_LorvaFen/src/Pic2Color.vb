@@ -125,8 +125,8 @@ Public Class Pic2Color
             retRGBs = New ArrayList
             cnt = 0
 
-            Dim cr As Integer, cg As Integer, cb As Integer, colorCount As Integer, _RGB As Integer()
-            Dim cc As Integer
+            Dim cr As Long, cg As Long, cb As Long, colorCount As Long, _RGB As Integer()
+            Dim cc As Long
             For Each idxList In clrs
                 cnt = cnt + 1 'number of an color
                 cr = 0 'summary red
@@ -136,8 +136,7 @@ Public Class Pic2Color
                 For Each idx In idxList 'prebrowse all colors
                     cc = hashIDC(idx) 'counted current color
                     _RGB = hashRGB(idx)
-                    ' Sums are weighted by pixel count; 255 times the pixel total must fit in an
-                    ' Integer, which limits images to about 8.4 million pixels.
+                    ' Sums are weighted by pixel count, in Long so large photos don't overflow.
                     cr = cr + _RGB(0) * cc
                     cg = cg + _RGB(1) * cc
                     cb = cb + _RGB(2) * cc

@@ -58,14 +58,14 @@ Public Class ctlSlider
     Public Property SliderValue() As Integer
         Get
             ' The value is read back from the handle position; e.g. width 110, handle 17, Left 46
-            ' gives floor(46 / 93 * 100) = 49.
-            _curValue = Math.Floor(pbHandle.Left / (Me.Width - pbHandle.Width) * (_max - _min))
+            ' gives 0 + floor(46 / 93 * 100) = 49.
+            _curValue = _min + Math.Floor(pbHandle.Left / (Me.Width - pbHandle.Width) * (_max - _min))
             Return _curValue
         End Get
         Set(ByVal value As Integer)
             _curValue = value
-            ' Example: value 50 on a 93-pixel track gives Left floor(50 / 100 * 93) = 46.
-            pbHandle.Left = Math.Floor(value / (_max - _min) * (Me.Width - pbHandle.Width))
+            ' Example: value 50 on a 93-pixel track from 0 to 100 gives Left floor(50 / 100 * 93) = 46.
+            pbHandle.Left = Math.Floor((value - _min) / (_max - _min) * (Me.Width - pbHandle.Width))
         End Set
     End Property
     Public Property SliderMaximum() As Integer
@@ -96,7 +96,7 @@ Public Class ctlSlider
 
     Private Sub pbHandle_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbHandle.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ' Positions past either end snap to that end without raising SliderValue_Changed.
+            ' Positions past either end snap to that end.
             If pbHandle.Left + (e.X - _x) < 0 Then
                 pbHandle.Left = 0
             ElseIf pbHandle.Left + (e.X - _x) > (Me.Width - pbHandle.Width) Then
@@ -104,8 +104,8 @@ Public Class ctlSlider
             Else
                 pbHandle.Left = pbHandle.Left + (e.X - _x)
                 pbHandle.Refresh()
-                RaiseEvent SliderValue_Changed(Me.SliderValue)
             End If
+            RaiseEvent SliderValue_Changed(Me.SliderValue)
         End If
     End Sub
 
@@ -120,6 +120,7 @@ Public Class ctlSlider
             Else
                 pbHandle.Left = e.X
             End If
+            If pbHandle.Left > Me.Width - pbHandle.Width Then pbHandle.Left = Me.Width - pbHandle.Width
             RaiseEvent SliderValue_Changed(Me.SliderValue)
         End If
     End Sub

@@ -84,6 +84,7 @@ Public Class frmColorPicker
         Me.pnPreviewPalette.BackColor = Color.White
         Me.pnExtractedColors.BackColor = Color.White
         Me.pnOldNewColors.BackColor = Color.FromArgb(120, 120, 120)
+        Me.LoadHSMaps()
         Me.DrawHScolorPatch()
         modGUI.ClipRoundCorners(Me, 0, 0, Me.Width, Me.Height, 9)
 
@@ -143,8 +144,6 @@ Public Class frmColorPicker
         ' The default palette folder sits beside the executable, and LoadPalette below fills the
         ' Palette tab from it during construction.
         Me.tbDirectory.Text = Application.StartupPath() & "\Palettes"
-
-        Me.LoadHSMaps()
 
         Me.LoadPalette()
 
@@ -548,13 +547,16 @@ Public Class frmColorPicker
             ' With the panel 187 px high, steps sit about 1.87 px apart (v 50 gives JJ =
             ' CInt(93.5) = 94). Each step is drawn on two lines so no gaps show.
             JJ = CInt(v * Me.pnB.Height / 100)
-            graph.DrawLine(New Pen(System.Drawing.Color.FromArgb(CInt(rg), CInt(gg), CInt(bg)), 1), 0, JJ, Me.pnB.Width - 1, JJ)
-            graph.DrawLine(New Pen(System.Drawing.Color.FromArgb(CInt(rg), CInt(gg), CInt(bg)), 1), 0, JJ + 1, Me.pnB.Width - 1, JJ + 1)
+            Using p As New Pen(System.Drawing.Color.FromArgb(CInt(rg), CInt(gg), CInt(bg)), 1)
+                graph.DrawLine(p, 0, JJ, Me.pnB.Width - 1, JJ)
+                graph.DrawLine(p, 0, JJ + 1, Me.pnB.Width - 1, JJ + 1)
+            End Using
             v = v + 1
         Loop Until v >= 100
 
         ' Draw the current brightness position
         graph.DrawLine(Pens.White, 0, CSng((100 - Me._vv) / 100 * Me.pnB.Height), Me.pnB.Width, CSng((100 - Me._vv) / 100 * Me.pnB.Height))
+        graph.Dispose()
     End Sub
 
 #End Region
@@ -563,7 +565,7 @@ Public Class frmColorPicker
 
     Private Sub cmdRandomColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRandomColor.Click
         Dim R As New System.Random(Date.Now.Millisecond)
-        Me._StartColor = Color.FromArgb(R.Next(0, 255), R.Next(0, 255), R.Next(0, 255))
+        Me._StartColor = Color.FromArgb(R.Next(0, 256), R.Next(0, 256), R.Next(0, 256))
         Me.pnSelectedColor.BackColor = Me._StartColor
     End Sub
 
@@ -584,7 +586,7 @@ Public Class frmColorPicker
         ' read back from the map.
         Me._hh = CInt(e.X / Me.pnHS.Width * 360)
         Me._ss = CInt(e.Y / Me.pnHS.Height * 100)
-        Me.pnSelectedColor.BackColor = New Bitmap(Me.pnHS.BackgroundImage).GetPixel(CInt(Me._hh), CInt(Me._ss))
+        Me.pnSelectedColor.BackColor = CType(Me.pnHS.BackgroundImage, Bitmap).GetPixel(CInt(Me._hh), CInt(Me._ss))
     End Sub
 
     Private Sub pnHS_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnHS.MouseMove
@@ -594,7 +596,7 @@ Public Class frmColorPicker
             If e.X < 0 Or e.Y < 0 Or e.X >= Me.pnHS.Width Or e.Y >= Me.pnHS.Height Then Exit Sub
             Me._hh = CInt(e.X / Me.pnHS.Width * 360)
             Me._ss = CInt(e.Y / Me.pnHS.Height * 100)
-            Me.pnSelectedColor.BackColor = New Bitmap(Me.pnHS.BackgroundImage).GetPixel(CInt(Me._hh), CInt(Me._ss))
+            Me.pnSelectedColor.BackColor = CType(Me.pnHS.BackgroundImage, Bitmap).GetPixel(CInt(Me._hh), CInt(Me._ss))
         End If
     End Sub
 
@@ -918,6 +920,7 @@ Public Class frmColorPicker
     End Sub
 
     Private Sub paletteSelected(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.pnPreviewPalette.Controls.Count > 0 Then Me.pnPreviewPalette.Controls(0).Dispose()
         Me.pnPreviewPalette.Controls.Clear()
         Dim pp As LorvaFen.PaletteControl_new = New LorvaFen.FileIO().Load(CStr(CType(sender, PictureBox).Tag))
         pp.StaticPalette = True

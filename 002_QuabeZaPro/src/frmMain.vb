@@ -230,22 +230,26 @@ Public Class frmMain
         Next
 
         For Each item In pixelcolored.Keys
-            g.DrawRectangle(New Pen(CType(pixelcolored(item), Color)), New Rectangle(item, New Size(1, 1)))
+            Using p As New Pen(CType(pixelcolored(item), Color))
+                g.DrawRectangle(p, New Rectangle(item, New Size(1, 1)))
+            End Using
         Next
-
+        g.Dispose()
 
     End Sub
 
     ''' <summary>
-    ''' Drawing done through CreateGraphics is lost when the panel repaints, so the form's Paint
+    ''' Drawing done through CreateGraphics is lost when the panel repaints, so the panel's Paint
     ''' redraws the cached wheel from pixelcolored.
     ''' </summary>
-    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim g As Graphics = Me.Panel2.CreateGraphics
+    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+        Dim g As Graphics = e.Graphics
         Dim item As Point
 
         For Each item In pixelcolored.Keys
-            g.DrawRectangle(New Pen(CType(pixelcolored(item), Color)), New Rectangle(item, New Size(1, 1)))
+            Using p As New Pen(CType(pixelcolored(item), Color))
+                g.DrawRectangle(p, New Rectangle(item, New Size(1, 1)))
+            End Using
         Next
 
     End Sub

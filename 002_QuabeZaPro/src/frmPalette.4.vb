@@ -94,7 +94,7 @@ Partial Public Class frmPalette
             pnFrame_b.BackgroundImage = My.Resources.bframe_b
             pnFrame_b_l.BackgroundImage = My.Resources.bframe_b_l
             pnFrame_b_r.BackgroundImage = My.Resources.bframe_b_r
-            cmdEyeDropper.BackgroundImage = My.Resources.beyedropper
+            cmdEyeDropper.BackgroundImage = My.Resources.nbeyedropper
             If cmdUndo.Enabled = True Then
                 cmdUndo.BackgroundImage = My.Resources.nbback
             Else

@@ -70,6 +70,7 @@ Partial Public Class frmPalette
 
     Private Sub SwatchClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
         SwatchCount -= 1
+        SwatchesList.Remove(sender)
 
     End Sub
 
@@ -364,7 +365,10 @@ Partial Public Class frmPalette
         If _Infocus Then
             gWhite = pnWhite.CreateGraphics
             gWhite.Clear(Color.White)
-            gWhite.DrawRectangle(New Pen(lineColor, 1), 0, 0, pnWhite.Width, pnWhite.Height - 1)
+            Using p As New Pen(lineColor, 1)
+                gWhite.DrawRectangle(p, 0, 0, pnWhite.Width, pnWhite.Height - 1)
+            End Using
+            gWhite.Dispose()
         Else
             PaintPaletteBorder(pnWhite, _newX, 0, _newWidth, _newHeight)
         End If
@@ -643,6 +647,7 @@ Partial Public Class frmPalette
             menu4patch.Enabled = True
             menuSlim.Enabled = True
             menuHuge.Enabled = True
+            menuCustom.Enabled = True
             For Each subitem In menuLayout.DropDownItems
                 subitem.Checked = False
             Next

@@ -136,8 +136,9 @@ Public Class thisRenderer : Inherits ToolStripRenderer
 
         MyBase.OnRenderToolStripBackground(e)
 
-        Dim linGrBrush As New System.Drawing.Drawing2D.LinearGradientBrush(e.AffectedBounds, Color.Yellow, e.BackColor, LinearGradientMode.Vertical)
-        e.Graphics.FillRectangle(linGrBrush, e.AffectedBounds)
+        Using linGrBrush As New System.Drawing.Drawing2D.LinearGradientBrush(e.AffectedBounds, Color.Yellow, e.BackColor, LinearGradientMode.Vertical)
+            e.Graphics.FillRectangle(linGrBrush, e.AffectedBounds)
+        End Using
 
     End Sub
 
@@ -147,8 +148,9 @@ Public Class thisRenderer : Inherits ToolStripRenderer
 
         ' Drop-down buttons use the same vertical gradient, going from tomato to the item's back
         ' colour.
-        Dim linGrBrush As New System.Drawing.Drawing2D.LinearGradientBrush(e.Item.Bounds, Color.Tomato, e.Item.BackColor, LinearGradientMode.Vertical)
-        e.Graphics.FillRectangle(linGrBrush, e.Item.Bounds)
+        Using linGrBrush As New System.Drawing.Drawing2D.LinearGradientBrush(New Rectangle(Point.Empty, e.Item.Size), Color.Tomato, e.Item.BackColor, LinearGradientMode.Vertical)
+            e.Graphics.FillRectangle(linGrBrush, New Rectangle(Point.Empty, e.Item.Size))
+        End Using
 
     End Sub
 

@@ -51,9 +51,12 @@ Friend Module modGUI
         ' An outer grey ring of 208 is followed by two lighter rings of 240. Each ring is inset by
         ' one pixel and is 2 pixels narrower than the one before, so a width of 100 gives
         ' rectangles of 99, 97 and 95.
-        gPanel.DrawRectangle(New Pen(Color.FromArgb(208, 208, 208), 1), New Rectangle(newX, 0, newWidth - 1, newHeight - 1))
-        gPanel.DrawRectangle(New Pen(Color.FromArgb(240, 240, 240), 1), New Rectangle(newX + 1, 1, newWidth - 3, newHeight - 3))
-        gPanel.DrawRectangle(New Pen(Color.FromArgb(240, 240, 240), 1), New Rectangle(newX + 2, 2, newWidth - 5, newHeight - 5))
+        Using outer As New Pen(Color.FromArgb(208, 208, 208), 1), inner As New Pen(Color.FromArgb(240, 240, 240), 1)
+            gPanel.DrawRectangle(outer, New Rectangle(newX, 0, newWidth - 1, newHeight - 1))
+            gPanel.DrawRectangle(inner, New Rectangle(newX + 1, 1, newWidth - 3, newHeight - 3))
+            gPanel.DrawRectangle(inner, New Rectangle(newX + 2, 2, newWidth - 5, newHeight - 5))
+        End Using
+        gPanel.Dispose()
 
     End Sub
 End Module

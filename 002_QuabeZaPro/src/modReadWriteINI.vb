@@ -32,6 +32,7 @@ Module modReadWriteINI
 
             FileClose(fileNumber)
         Catch ex As Exception
+            FileClose()
         End Try
 
     End Sub
