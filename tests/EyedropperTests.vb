@@ -11,10 +11,10 @@ Public Class EyedropperTests
                                                    Threading.Thread.Sleep(1000)
                                                    Process.Start("xdotool", "mousemove 60 60 click 1").WaitForExit()
                                                End Sub)
-        CType(window.Controls.Find("cmdEyeDropper", True).Single, Button).PerformClick()
+        Part(Of Button)(window, "cmdEyeDropper").PerformClick()
         clicker.Wait()
-        Assert.Equal(target.BackColor.ToArgb, window.Controls.Find("pbCurrentColor", True).Single.BackColor.ToArgb)
-        Dim palette = window.Controls.Find("pnWhite", True).Single.Controls.OfType(Of LorvaFen.PaletteControl_new).Single
+        Assert.Equal(target.BackColor.ToArgb, Part(Of PictureBox)(window, "pbCurrentColor").BackColor.ToArgb)
+        Dim palette = FormParts.Palette(window)
         Assert.Equal(target.BackColor.ToArgb, palette.StartColor.ToArgb)
         Assert.Equal(target.BackColor.ToArgb, CType(palette.ColorsList(palette.StartIndex), Color).ToArgb)
         Shut(window)
