@@ -111,10 +111,10 @@ Public Class LorvaFen
             If ct < Kb Then Kb = ct
             If Mb < Kb Then Kb = Mb
             If Yb < Kb Then Kb = Yb
-            c = (ct - Kb) / (1 - Kb) * ref_Y
-            m = (Mb - Kb) / (1 - Kb) * ref_Y
-            y = (Yb - Kb) / (1 - Kb) * ref_Y
-            k = CByte(Kb * ref_Y)
+            c = (ct - Kb) / (1 - Kb) * 100
+            m = (Mb - Kb) / (1 - Kb) * 100
+            y = (Yb - Kb) / (1 - Kb) * 100
+            k = CByte(Kb * 100)
         End If
         Return c & ", " & m & ", " & y & ", " & k
     End Function
@@ -127,10 +127,10 @@ Public Class LorvaFen
         Dim Mb As Single
         Dim Yb As Single
         Dim Kb As Single
-        ct = cc / ref_Y
-        Mb = mm / ref_Y
-        Yb = yy / ref_Y
-        Kb = kk / ref_Y
+        ct = cc / 100
+        Mb = mm / 100
+        Yb = yy / 100
+        Kb = kk / 100
         rr = (1 - ct) * (1 - Kb) * 255
         gg = (1 - Mb) * (1 - Kb) * 255
         bb = (1 - Yb) * (1 - Kb) * 255
@@ -541,7 +541,7 @@ Public Class LorvaFen
 
     Public Function GetColorDifference(ByVal color1 As Color, ByVal color2 As Color) As Double
 
-        Dim r1, v1, b1 As Integer
+        Dim r1, g1, b1 As Integer
 
         ' The larger channel is always subtracted from, because Byte minus Byte stays a Byte and
         ' would overflow below zero. The result ranges from 0 to 765.
@@ -551,27 +551,27 @@ Public Class LorvaFen
             r1 = color2.R - color1.R
         End If
         If color1.G > color2.G Then
-            v1 = color1.G - color2.G
+            g1 = color1.G - color2.G
         Else
-            v1 = color2.G - color1.G
+            g1 = color2.G - color1.G
         End If
         If color1.B > color2.B Then
             b1 = color1.B - color2.B
         Else
             b1 = color2.B - color1.B
         End If
-        Return r1 + v1 + b1
+        Return r1 + g1 + b1
     End Function
 
     Public Function GetDistanceInLAB(ByVal color1 As Color, ByVal color2 As Color) As Double
-        Dim v1, A1, b1, v2, A2, b2, distV, distA, distB As Double
+        Dim L1, A1, b1, L2, A2, b2, distL, distA, distB As Double
 
-        RGBtoCIE(color1, v1, A1, b1)
-        RGBtoCIE(color2, v2, A2, b2)
-        If v1 > v2 Then
-            distV = v1 - v2
+        RGBtoCIE(color1, L1, A1, b1)
+        RGBtoCIE(color2, L2, A2, b2)
+        If L1 > L2 Then
+            distL = L1 - L2
         Else
-            distV = v2 - v1
+            distL = L2 - L1
         End If
         If A1 > A2 Then
             distA = A1 - A2
@@ -583,7 +583,7 @@ Public Class LorvaFen
         Else
             distB = b2 - b1
         End If
-        Return Math.Sqrt(distV * distV + distA * distA + distB * distB)
+        Return Math.Sqrt(distL * distL + distA * distA + distB * distB)
     End Function
 
 
@@ -673,10 +673,10 @@ Public Class LorvaFen
                 ByVal _lightness As Integer, ByVal _chroma As Integer) As Object
         ' Radii grow by _lightness or _chroma percent and are rounded back to Integer. Example:
         ' dL1=10 with _lightness=50 becomes 15.
-        dL1 = dL1 * (1 + _lightness / ref_Y)
-        dC1 = dC1 * (1 + _chroma / ref_Y)
-        dL2 = dL2 * (1 + _lightness / ref_Y)
-        dC2 = dC2 * (1 + _chroma / ref_Y)
+        dL1 = dL1 * (1 + _lightness / 100)
+        dC1 = dC1 * (1 + _chroma / 100)
+        dL2 = dL2 * (1 + _lightness / 100)
+        dC2 = dC2 * (1 + _chroma / 100)
         Dim L1, a1, b1, L2, a2, b2 As Double
         Me.RGBtoCIE(rgb1, L1, a1, b1)
         Me.RGBtoCIE(rgb2, L2, a2, b2)
@@ -736,29 +736,29 @@ Public Class LorvaFen
     End Function
 
     Public Function GenerateColor(ByVal c1 As Color, ByVal c2 As Color, ByVal dL As Integer, ByVal dC As Integer, ByVal cellCount As Integer) As System.Collections.ArrayList
-        Dim v1, a1, b1, v2, a2, b2 As Double
-        Me.RGBtoCIE(c1, v1, a1, b1)
-        Me.RGBtoCIE(c2, v2, a2, b2)
+        Dim L1, a1, b1, L2, a2, b2 As Double
+        Me.RGBtoCIE(c1, L1, a1, b1)
+        Me.RGBtoCIE(c2, L2, a2, b2)
 
-        Dim v As Double = (v1 + v2) / 2
+        Dim L As Double = (L1 + L2) / 2
         Dim A As Double = (a1 + a2) / 2
         Dim B As Double = (b1 + b2) / 2
 
         Dim palette_cie As New ArrayList
         Dim rand As New System.Random
         For i As Integer = 0 To cellCount - 1
-            Dim newV As Double = v
+            Dim newL As Double = L
             Dim newA As Double = A
             Dim newB As Double = B
             ' The return value is ignored. When GetRndmLAB fails, the midpoint is left unchanged
             ' and used as is.
-            GetRndmLAB(newV, newA, newB, dC, dL)
+            GetRndmLAB(newL, newA, newB, dC, dL)
             ' About half the colors are drawn between c1 and the perturbed midpoint, and the rest
             ' between c2 and it.
             If Rnd() > Rnd() Then
-                palette_cie.Add(GetRndmLAB_LinearInBetween(v1, a1, b1, newV, newA, newB))
+                palette_cie.Add(GetRndmLAB_LinearInBetween(L1, a1, b1, newL, newA, newB))
             Else
-                palette_cie.Add(GetRndmLAB_LinearInBetween(v2, a2, b2, newV, newA, newB))
+                palette_cie.Add(GetRndmLAB_LinearInBetween(L2, a2, b2, newL, newA, newB))
             End If
         Next
         Return palette_cie
@@ -769,8 +769,8 @@ Public Class LorvaFen
     ''' hold each new color, and locked cells keep their color.
     ''' </summary>
     Public Function GenerateColor(ByVal rgb As Color, ByVal dL As Integer, ByVal dC As Integer, ByRef cells As CellList, ByVal _lightness As Integer, ByVal _Chroma As Integer) As CellList
-        dL = dL * (1 + _lightness / ref_Y)
-        dC = dC * (1 + _Chroma / ref_Y)
+        dL = dL * (1 + _lightness / 100)
+        dC = dC * (1 + _Chroma / 100)
         Dim L, a, b As Double
         Me.RGBtoCIE(rgb, L, a, b)
 
@@ -780,7 +780,6 @@ Public Class LorvaFen
         Dim newB As Double
         Dim r As Double
         Dim Angle_random As Double
-        Dim _L_ As Double
         Dim change As Double
 
         Dim _cell As Cell
@@ -790,23 +789,18 @@ Public Class LorvaFen
                 If Not _cell.isLocked Then
                     x = 0
                     Do
-                        _L_ = L
-                        newA = a
-                        newB = b
                         r = Rnd()
                         Angle_random = Rnd() * 2 * Math.PI
-                        newL = _L_ - dL + 2 * Rnd() * dL
-                        newA = newA + r * dC * Math.Cos(Angle_random)
-                        newB = newB + r * dC * Math.Sin(Angle_random)
+                        newL = L - dL + 2 * Rnd() * dL
+                        newA = a + r * dC * Math.Cos(Angle_random)
+                        newB = b + r * dC * Math.Sin(Angle_random)
                         x += 1
                     Loop While Not Me.CIEtoRGB(newL, newA, newB, rgb)
 
                     ' A cell found on the x-th try adds 100/x. The loop continues until the
                     ' per-cell average reaches 10.
-                    change += 1 / x * ref_Y
+                    change += 1 / x * 100
                     _cell.cColor = rgb
-                Else
-                    _cell.cColor = _cell.cColor
                 End If
 
             Next
@@ -830,8 +824,8 @@ Public Class LorvaFen
     Public Function GenerateColor(ByVal rgb As Color, ByVal dL As Integer, ByVal dC As Integer, ByRef cells As Object, _
                                   ByVal _lightness As Integer, ByVal _Chroma As Integer, _
                                   ByVal minSaturation As Double, ByVal maxSaturation As Double) As Object
-        dL = dL * (1 + _lightness / ref_Y)
-        dC = dC * (1 + _Chroma / ref_Y)
+        dL = dL * (1 + _lightness / 100)
+        dC = dC * (1 + _Chroma / 100)
         Dim L, a, b As Double
         Me.RGBtoCIE(rgb, L, a, b)
         Return getRandColorInCyl_autoIncrementBySuccessRate_SaturationRangeCutOff(L, a, b, dL, dC, cells, _
@@ -850,7 +844,6 @@ Public Class LorvaFen
         Dim newB As Double
         Dim r As Double
         Dim Angle_random As Double
-        Dim _L_ As Double
         Dim _newColor As System.Drawing.Color
         Dim change As Double
 
@@ -864,24 +857,19 @@ Public Class LorvaFen
                 If _cell.isLocked = False Then
                     x = 0
                     Do
-                        _L_ = L
-                        newA = A
-                        newB = B
                         r = Rnd()
                         Angle_random = Rnd() * 2 * Math.PI
-                        newL = _L_ - dL + 2 * Rnd() * dL
-                        newA = newA + r * dC * Math.Cos(Angle_random)
-                        newB = newB + r * dC * Math.Sin(Angle_random)
+                        newL = L - dL + 2 * Rnd() * dL
+                        newA = A + r * dC * Math.Cos(Angle_random)
+                        newB = B + r * dC * Math.Sin(Angle_random)
                         x += 1
                     Loop While Not Me.CIEtoRGB(newL, newA, newB, _newColor)
 
                     ' A cell found on the x-th try adds 100/x, so 4 tries add 25. The outer loop
                     ' stops once the running total per cell reaches 10. The total is not reset
                     ' between passes.
-                    change += 1 / x * ref_Y
+                    change += 1 / x * 100
                     _cell.cColor = _newColor
-                Else
-                    _cell.cColor = _cell.cColor
                 End If
 
             Next
@@ -911,7 +899,6 @@ Public Class LorvaFen
         Dim newB As Double
         Dim r As Double
         Dim Angle_random As Double
-        Dim _L_ As Double
         Dim _newColor As System.Drawing.Color
         Dim change As Double
 
@@ -925,14 +912,11 @@ Public Class LorvaFen
                 If _cell.isLocked = False Then
                     x = 0
                     Do
-                        _L_ = L
-                        newA = A
-                        newB = B
                         r = Rnd()
                         Angle_random = Rnd() * 2 * Math.PI
-                        newL = _L_ - dL + 2 * Rnd() * dL
-                        newA = newA + r * dC * Math.Cos(Angle_random)
-                        newB = newB + r * dC * Math.Sin(Angle_random)
+                        newL = L - dL + 2 * Rnd() * dL
+                        newA = A + r * dC * Math.Cos(Angle_random)
+                        newB = B + r * dC * Math.Sin(Angle_random)
                         x += 1
                         If Me.CIEtoRGB(newL, newA, newB, _newColor) Then
                             ' Only in-gamut samples count toward the 100-try cap. After that the
@@ -945,10 +929,8 @@ Public Class LorvaFen
                             Exit Do
                         End If
                     Loop While True
-                    change += 1 / x * ref_Y
+                    change += 1 / x * 100
                     _cell.cColor = _newColor
-                Else
-                    _cell.cColor = _cell.cColor
                 End If
             Next
 

@@ -32,9 +32,9 @@ Public Class Pic2Color
         Dim idx As Integer
 
         'updates hash-table with the image pixel values
-        For y As Integer = 0 To img.Width - 1
-            For x As Integer = 0 To img.Height - 1
-                nowPixel = img.GetPixel(y, x)
+        For x As Integer = 0 To img.Width - 1
+            For y As Integer = 0 To img.Height - 1
+                nowPixel = img.GetPixel(x, y)
                 nowPixelInt = nowPixel.ToArgb()
                 ' 16777215 is &HFFFFFF, so alpha is dropped and pixels differing only in
                 ' transparency share a key.
@@ -54,8 +54,8 @@ Public Class Pic2Color
                 Else
                     showHash.Add(idx, 1)
                 End If
-            Next x
-        Next y
+            Next y
+        Next x
 
         Return showHash
     End Function

@@ -8,12 +8,12 @@ Module modReadWriteINI
 
     Public confFilename As String = "Conf.ini"
     Private fileFullName As String = Application.StartupPath & "\" & confFilename
-    Public Structure QuabeZaetteRecord
+    Public Structure SettingRecord
         Dim Name As String
         Dim valueInt As Integer
 
     End Structure
-    Private iniRecord As QuabeZaetteRecord
+    Private iniRecord As SettingRecord
 
     ''' <summary>
     ''' All errors are swallowed, so a failed save never interrupts the user. Binary mode writes
