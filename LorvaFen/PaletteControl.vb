@@ -598,8 +598,8 @@ Partial Public Class PaletteControl
         Dim rec As Rectangle
         Dim ci As Color
         For Each v In Me._Cells.Values
-            Dim if1 As Cell = CType(v, Cell)
-            ci = if1.cColor
+            Dim aCell As Cell = CType(v, Cell)
+            ci = aCell.cColor
 
             ri = ci.R
             gi = ci.G
@@ -616,42 +616,42 @@ Partial Public Class PaletteControl
             End If
             pi = New Pen(Color.FromArgb(min, min, min), 1)
 
-            If if1.isLocked Then
-                rec = if1.Rect
+            If aCell.isLocked Then
+                rec = aCell.Rect
 
                 If Me._Style = PaletteStyle.Slim Then
                     rec.Height = 4
                     rec.Width = 4
 
-                    rec.X = if1.Rect.X + Int((if1.Rect.Width) / 2) - Int((rec.Width) / 2)
-                    rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                    rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 2) - Int((rec.Width) / 2)
+                    rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
 
                 Else
                     If Me._Style = PaletteStyle.Patch4 Then
                         rec.Height = 8
                         rec.Width = 8
-                        Select Case if1.index
+                        Select Case aCell.index
                             Case 0
-                                rec.X = if1.Rect.X + Int((if1.Rect.Width) / 3) - Int((rec.Width) / 2)
-                                rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                                rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 3) - Int((rec.Width) / 2)
+                                rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                             Case 1
-                                rec.X = if1.Rect.X + Int((if1.Rect.Width) / 2) - Int((rec.Width) / 2)
-                                rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                                rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 2) - Int((rec.Width) / 2)
+                                rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                             Case 2
-                                rec.X = if1.Rect.X + Int((if1.Rect.Width * 2) / 3) - Int((rec.Width) / 2)
-                                rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                                rec.X = aCell.Rect.X + Int((aCell.Rect.Width * 2) / 3) - Int((rec.Width) / 2)
+                                rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                             Case 3
-                                rec.X = if1.Rect.X + Int((if1.Rect.Width) / 2) - Int((rec.Width) / 2)
-                                rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                                rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 2) - Int((rec.Width) / 2)
+                                rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                             Case 4
-                                rec.X = if1.Rect.X + Int((if1.Rect.Width) / 2) - Int((rec.Width) / 2)
-                                rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                                rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 2) - Int((rec.Width) / 2)
+                                rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                         End Select
                     Else
                         rec.Height = 8
                         rec.Width = 8
-                        rec.X = if1.Rect.X + Int((if1.Rect.Width) / 2) - Int((rec.Width) / 2)
-                        rec.Y = if1.Rect.Y + Int((if1.Rect.Height) / 2) - Int((rec.Height) / 2)
+                        rec.X = aCell.Rect.X + Int((aCell.Rect.Width) / 2) - Int((rec.Width) / 2)
+                        rec.Y = aCell.Rect.Y + Int((aCell.Rect.Height) / 2) - Int((rec.Height) / 2)
                     End If
                 End If
                 g.DrawEllipse(pi, rec)
@@ -1182,17 +1182,16 @@ Partial Public Class PaletteControl
             Me._MouseHold = False
             Me._EndP = e.Location
 
-            Dim tempColor As Color = Color.White
             Dim r1 As Rectangle
-            Dim c1 As Cell = New Cell(tempColor, New Rectangle(0, 0, 1, 1), -1)
+            Dim c1 As Cell = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
             Dim c2 As Cell = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
 
             For Each v In Me._Cells.Values
 
-                Dim if1 As Cell = CType(v, Cell)
-                If if1.Rect.Contains(Me._StartP) Then
-                    r1 = if1.Rect
-                    c1 = if1
+                Dim aCell As Cell = CType(v, Cell)
+                If aCell.Rect.Contains(Me._StartP) Then
+                    r1 = aCell.Rect
+                    c1 = aCell
                     Exit For
                 Else
                     r1 = New Rectangle(0, 0, 1, 1)
@@ -1202,10 +1201,10 @@ Partial Public Class PaletteControl
 
             Dim r2 As Rectangle
             For Each v In Me._Cells.Values
-                Dim if1 As Cell = CType(v, Cell)
-                If if1.Rect.Contains(Me._EndP) Then
-                    r2 = if1.Rect
-                    c2 = if1
+                Dim aCell As Cell = CType(v, Cell)
+                If aCell.Rect.Contains(Me._EndP) Then
+                    r2 = aCell.Rect
+                    c2 = aCell
                     Exit For
                 Else
                     r2 = New Rectangle(0, 0, 1, 1)
@@ -1214,7 +1213,7 @@ Partial Public Class PaletteControl
             Next
 
             Dim i, j As Integer
-            Dim cc1, cc2, tembColor As Cell
+            Dim cc1, cc2, tCell As Cell
             If Me._Style = PaletteStyle.Patch4 Then
                 cc1 = Me._Cells.GetCell(Me._Firsts(Me._Style))
                 If cc1.Rect.Contains(Me._StartP) Then
@@ -1232,9 +1231,9 @@ Partial Public Class PaletteControl
                 Select Case Me._Style
                     Case PaletteStyle.CustomMxN
                         For i = 0 To Me._Cells.Count - 1
-                            tembColor = Me._Cells.GetCell(i)
-                            If tembColor.Rect.Contains(e.Location) Then
-                                c1 = tembColor
+                            tCell = Me._Cells.GetCell(i)
+                            If tCell.Rect.Contains(e.Location) Then
+                                c1 = tCell
                                 Exit For
                             Else
                                 c1 = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
@@ -1243,9 +1242,9 @@ Partial Public Class PaletteControl
 
                     Case PaletteStyle.Slim
                         For j = 0 To Me._Cells.Count - 1
-                            tembColor = Me._Cells.GetCell(j)
-                            If tembColor.Rect.Contains(e.Location) Then
-                                c1 = tembColor
+                            tCell = Me._Cells.GetCell(j)
+                            If tCell.Rect.Contains(e.Location) Then
+                                c1 = tCell
                                 Exit For
                             Else
                                 c2 = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
@@ -1254,9 +1253,9 @@ Partial Public Class PaletteControl
 
                     Case PaletteStyle.Huge
                         For j = 0 To Me._Cells.Count - 1
-                            tembColor = Me._Cells.GetCell(j)
-                            If tembColor.Rect.Contains(e.Location) Then
-                                c1 = tembColor
+                            tCell = Me._Cells.GetCell(j)
+                            If tCell.Rect.Contains(e.Location) Then
+                                c1 = tCell
                                 Exit For
                             Else
                                 c2 = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)

@@ -165,16 +165,16 @@ Public Class PaletteControl_new
     ''' are width-bound and give 200x150, while 400x200 are height-bound and give 267x200.
     ''' </summary>
     Public Sub ResizeToScale(ByVal limWidth As Integer, ByVal limHeight As Integer)
-        Dim achRatio As Double = Me.Width / Me.Height
+        Dim aspectRatio As Double = Me.Width / Me.Height
 
-        If limWidth / limHeight > achRatio Then
+        If limWidth / limHeight > aspectRatio Then
             'limited by limHeight
             Me.Height = limHeight
-            Me.Width = Me.Height * achRatio
+            Me.Width = Me.Height * aspectRatio
         Else
             'limited by limWidth
             Me.Width = limWidth
-            Me.Height = Me.Width / achRatio
+            Me.Height = Me.Width / aspectRatio
         End If
         ResizePalette()
     End Sub
@@ -295,11 +295,11 @@ Public Class PaletteControl_new
     Default Public ReadOnly Property PreviewBitmap(ByVal bmWidth As Integer, ByVal bmHeight As Integer) As Bitmap
         Get
             Dim tBitmap As Bitmap
-            Dim achRatio As Double = Me.Width / Me.Height
+            Dim aspectRatio As Double = Me.Width / Me.Height
             Dim tWidth As Integer = Me.Width
             Dim tHeight As Integer = Me.Height
             ResizeToScale(bmWidth, bmHeight)
-            tBitmap = New Bitmap(bmWidth, CInt(Me.Width / achRatio))
+            tBitmap = New Bitmap(bmWidth, CInt(Me.Width / aspectRatio))
 
             Dim mGraphic = Graphics.FromImage(tBitmap)
             Repaint(mGraphic, False, False)
@@ -956,7 +956,7 @@ Public Class PaletteControl_new
     ''' </summary>
     Private Function getHighlightColor(ByVal cColor As Color) As Color
         Dim r, g, b As Integer
-        Dim risinghSurface As Integer
+        Dim brightChannels As Integer
 
         Try
             ''
@@ -965,11 +965,11 @@ Public Class PaletteControl_new
             r = cColor.R
             g = cColor.G
             b = cColor.B
-            risinghSurface = 0
-            If r > Int(127.5) Then risinghSurface += 1
-            If g > Int(127.5) Then risinghSurface += 1
-            If b > Int(127.5) Then risinghSurface += 1
-            If risinghSurface >= 2 Then
+            brightChannels = 0
+            If r > Int(127.5) Then brightChannels += 1
+            If g > Int(127.5) Then brightChannels += 1
+            If b > Int(127.5) Then brightChannels += 1
+            If brightChannels >= 2 Then
                 'Darken the color
                 r = r * 2 / 3
                 g = g * 2 / 3

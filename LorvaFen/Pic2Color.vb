@@ -230,7 +230,6 @@ Public Class Pic2Color
     End Function
     Private Function mid(ByVal q() As Integer) As Integer()
         ' Halves each channel with flooring, so 127 becomes 63.
-        Dim rgb7() As Integer = New Integer() {(Math.Floor(q(0) / 2)), Math.Floor(q(1) / 2), Math.Floor(q(2) / 2)}
-        Return rgb7
+        Return New Integer() {Math.Floor(q(0) / 2), Math.Floor(q(1) / 2), Math.Floor(q(2) / 2)}
     End Function
 End Class
