@@ -32,9 +32,9 @@ Partial Class frmMain
         Me.menuLicense = New System.Windows.Forms.ToolStripMenuItem
         Me.pnControl = New System.Windows.Forms.Panel
         Me.TrackBar1 = New System.Windows.Forms.TrackBar
-        Me.Panel2 = New System.Windows.Forms.Panel
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.Panel14 = New System.Windows.Forms.Panel
+        Me.pnLabWheel = New System.Windows.Forms.Panel
+        Me.cmdLabWheel = New System.Windows.Forms.Button
+        Me.pnBlobLABColor1 = New System.Windows.Forms.Panel
         Me.lbBrightnessDiff = New System.Windows.Forms.Label
         Me.lbColorDiff = New System.Windows.Forms.Label
         Me.lbLABDistance = New System.Windows.Forms.Label
@@ -50,14 +50,14 @@ Partial Class frmMain
         Me.trackBlob1C = New System.Windows.Forms.TrackBar
         Me.pnCentroidLAB = New System.Windows.Forms.Panel
         Me.pnLinearRGB = New System.Windows.Forms.Panel
-        Me.Panel9 = New System.Windows.Forms.Panel
+        Me.pnCentroidColor2 = New System.Windows.Forms.Panel
         Me.pnBlobLAB = New System.Windows.Forms.Panel
         Me.BlobLAB = New System.Windows.Forms.Button
-        Me.Panel8 = New System.Windows.Forms.Panel
-        Me.Panel7 = New System.Windows.Forms.Panel
-        Me.Panel16 = New System.Windows.Forms.Panel
+        Me.pnBlobLABColor2 = New System.Windows.Forms.Panel
+        Me.pnLinearColor2 = New System.Windows.Forms.Panel
+        Me.pnCentroidColor1 = New System.Windows.Forms.Panel
         Me.CentroidLAB = New System.Windows.Forms.Button
-        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.pnLinearColor1 = New System.Windows.Forms.Panel
         Me.LinearRGB = New System.Windows.Forms.Button
         Me.Button1 = New System.Windows.Forms.Button
         Me.trackL = New System.Windows.Forms.TrackBar
@@ -142,9 +142,9 @@ Partial Class frmMain
         'pnControl
         '
         Me.pnControl.Controls.Add(Me.TrackBar1)
-        Me.pnControl.Controls.Add(Me.Panel2)
-        Me.pnControl.Controls.Add(Me.Button2)
-        Me.pnControl.Controls.Add(Me.Panel14)
+        Me.pnControl.Controls.Add(Me.pnLabWheel)
+        Me.pnControl.Controls.Add(Me.cmdLabWheel)
+        Me.pnControl.Controls.Add(Me.pnBlobLABColor1)
         Me.pnControl.Controls.Add(Me.lbBrightnessDiff)
         Me.pnControl.Controls.Add(Me.lbColorDiff)
         Me.pnControl.Controls.Add(Me.lbLABDistance)
@@ -160,14 +160,14 @@ Partial Class frmMain
         Me.pnControl.Controls.Add(Me.trackBlob1C)
         Me.pnControl.Controls.Add(Me.pnCentroidLAB)
         Me.pnControl.Controls.Add(Me.pnLinearRGB)
-        Me.pnControl.Controls.Add(Me.Panel9)
+        Me.pnControl.Controls.Add(Me.pnCentroidColor2)
         Me.pnControl.Controls.Add(Me.pnBlobLAB)
         Me.pnControl.Controls.Add(Me.BlobLAB)
-        Me.pnControl.Controls.Add(Me.Panel8)
-        Me.pnControl.Controls.Add(Me.Panel7)
-        Me.pnControl.Controls.Add(Me.Panel16)
+        Me.pnControl.Controls.Add(Me.pnBlobLABColor2)
+        Me.pnControl.Controls.Add(Me.pnLinearColor2)
+        Me.pnControl.Controls.Add(Me.pnCentroidColor1)
         Me.pnControl.Controls.Add(Me.CentroidLAB)
-        Me.pnControl.Controls.Add(Me.Panel1)
+        Me.pnControl.Controls.Add(Me.pnLinearColor1)
         Me.pnControl.Controls.Add(Me.LinearRGB)
         Me.pnControl.Controls.Add(Me.Button1)
         Me.pnControl.Controls.Add(Me.trackL)
@@ -190,30 +190,30 @@ Partial Class frmMain
         Me.TrackBar1.TabIndex = 37
         Me.TrackBar1.TickFrequency = 10
         '
-        'Panel2
+        'pnLabWheel
         '
-        Me.Panel2.BackColor = System.Drawing.Color.White
-        Me.Panel2.Location = New System.Drawing.Point(220, 268)
-        Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(200, 200)
-        Me.Panel2.TabIndex = 36
+        Me.pnLabWheel.BackColor = System.Drawing.Color.White
+        Me.pnLabWheel.Location = New System.Drawing.Point(220, 268)
+        Me.pnLabWheel.Name = "pnLabWheel"
+        Me.pnLabWheel.Size = New System.Drawing.Size(200, 200)
+        Me.pnLabWheel.TabIndex = 36
         '
-        'Button2
+        'cmdLabWheel
         '
-        Me.Button2.Location = New System.Drawing.Point(59, 328)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 35
-        Me.Button2.Text = "Button2"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.cmdLabWheel.Location = New System.Drawing.Point(59, 328)
+        Me.cmdLabWheel.Name = "cmdLabWheel"
+        Me.cmdLabWheel.Size = New System.Drawing.Size(75, 23)
+        Me.cmdLabWheel.TabIndex = 35
+        Me.cmdLabWheel.Text = "Button2"
+        Me.cmdLabWheel.UseVisualStyleBackColor = True
         '
-        'Panel14
+        'pnBlobLABColor1
         '
-        Me.Panel14.BackColor = System.Drawing.Color.Red
-        Me.Panel14.Location = New System.Drawing.Point(104, 129)
-        Me.Panel14.Name = "Panel14"
-        Me.Panel14.Size = New System.Drawing.Size(52, 47)
-        Me.Panel14.TabIndex = 11
+        Me.pnBlobLABColor1.BackColor = System.Drawing.Color.Red
+        Me.pnBlobLABColor1.Location = New System.Drawing.Point(104, 129)
+        Me.pnBlobLABColor1.Name = "pnBlobLABColor1"
+        Me.pnBlobLABColor1.Size = New System.Drawing.Size(52, 47)
+        Me.pnBlobLABColor1.TabIndex = 11
         '
         'lbBrightnessDiff
         '
@@ -348,13 +348,13 @@ Partial Class frmMain
         Me.pnLinearRGB.Size = New System.Drawing.Size(181, 47)
         Me.pnLinearRGB.TabIndex = 20
         '
-        'Panel9
+        'pnCentroidColor2
         '
-        Me.Panel9.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Panel9.Location = New System.Drawing.Point(350, 73)
-        Me.Panel9.Name = "Panel9"
-        Me.Panel9.Size = New System.Drawing.Size(52, 47)
-        Me.Panel9.TabIndex = 18
+        Me.pnCentroidColor2.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.pnCentroidColor2.Location = New System.Drawing.Point(350, 73)
+        Me.pnCentroidColor2.Name = "pnCentroidColor2"
+        Me.pnCentroidColor2.Size = New System.Drawing.Size(52, 47)
+        Me.pnCentroidColor2.TabIndex = 18
         '
         'pnBlobLAB
         '
@@ -372,29 +372,29 @@ Partial Class frmMain
         Me.BlobLAB.Text = "BlobLAB"
         Me.BlobLAB.UseVisualStyleBackColor = True
         '
-        'Panel8
+        'pnBlobLABColor2
         '
-        Me.Panel8.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Panel8.Location = New System.Drawing.Point(350, 126)
-        Me.Panel8.Name = "Panel8"
-        Me.Panel8.Size = New System.Drawing.Size(52, 47)
-        Me.Panel8.TabIndex = 17
+        Me.pnBlobLABColor2.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.pnBlobLABColor2.Location = New System.Drawing.Point(350, 126)
+        Me.pnBlobLABColor2.Name = "pnBlobLABColor2"
+        Me.pnBlobLABColor2.Size = New System.Drawing.Size(52, 47)
+        Me.pnBlobLABColor2.TabIndex = 17
         '
-        'Panel7
+        'pnLinearColor2
         '
-        Me.Panel7.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.Panel7.Location = New System.Drawing.Point(350, 20)
-        Me.Panel7.Name = "Panel7"
-        Me.Panel7.Size = New System.Drawing.Size(52, 47)
-        Me.Panel7.TabIndex = 10
+        Me.pnLinearColor2.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.pnLinearColor2.Location = New System.Drawing.Point(350, 20)
+        Me.pnLinearColor2.Name = "pnLinearColor2"
+        Me.pnLinearColor2.Size = New System.Drawing.Size(52, 47)
+        Me.pnLinearColor2.TabIndex = 10
         '
-        'Panel16
+        'pnCentroidColor1
         '
-        Me.Panel16.BackColor = System.Drawing.Color.Red
-        Me.Panel16.Location = New System.Drawing.Point(104, 73)
-        Me.Panel16.Name = "Panel16"
-        Me.Panel16.Size = New System.Drawing.Size(52, 47)
-        Me.Panel16.TabIndex = 12
+        Me.pnCentroidColor1.BackColor = System.Drawing.Color.Red
+        Me.pnCentroidColor1.Location = New System.Drawing.Point(104, 73)
+        Me.pnCentroidColor1.Name = "pnCentroidColor1"
+        Me.pnCentroidColor1.Size = New System.Drawing.Size(52, 47)
+        Me.pnCentroidColor1.TabIndex = 12
         '
         'CentroidLAB
         '
@@ -405,13 +405,13 @@ Partial Class frmMain
         Me.CentroidLAB.Text = "CentroidLAB"
         Me.CentroidLAB.UseVisualStyleBackColor = True
         '
-        'Panel1
+        'pnLinearColor1
         '
-        Me.Panel1.BackColor = System.Drawing.Color.Red
-        Me.Panel1.Location = New System.Drawing.Point(104, 20)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(52, 47)
-        Me.Panel1.TabIndex = 4
+        Me.pnLinearColor1.BackColor = System.Drawing.Color.Red
+        Me.pnLinearColor1.Location = New System.Drawing.Point(104, 20)
+        Me.pnLinearColor1.Name = "pnLinearColor1"
+        Me.pnLinearColor1.Size = New System.Drawing.Size(52, 47)
+        Me.pnLinearColor1.TabIndex = 4
         '
         'LinearRGB
         '
@@ -489,14 +489,14 @@ Partial Class frmMain
     Friend WithEvents trackL As System.Windows.Forms.TrackBar
     Friend WithEvents trackC As System.Windows.Forms.TrackBar
     Friend WithEvents LinearRGB As System.Windows.Forms.Button
-    Friend WithEvents Panel7 As System.Windows.Forms.Panel
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnLinearColor2 As System.Windows.Forms.Panel
+    Friend WithEvents pnLinearColor1 As System.Windows.Forms.Panel
     Friend WithEvents BlobLAB As System.Windows.Forms.Button
-    Friend WithEvents Panel8 As System.Windows.Forms.Panel
-    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents pnBlobLABColor2 As System.Windows.Forms.Panel
+    Friend WithEvents pnBlobLABColor1 As System.Windows.Forms.Panel
     Friend WithEvents pnBlobLAB As System.Windows.Forms.Panel
-    Friend WithEvents Panel9 As System.Windows.Forms.Panel
-    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents pnCentroidColor2 As System.Windows.Forms.Panel
+    Friend WithEvents pnCentroidColor1 As System.Windows.Forms.Panel
     Friend WithEvents CentroidLAB As System.Windows.Forms.Button
     Friend WithEvents pnCentroidLAB As System.Windows.Forms.Panel
     Friend WithEvents pnLinearRGB As System.Windows.Forms.Panel
@@ -516,8 +516,8 @@ Partial Class frmMain
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LayoutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DualStartColorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents pnLabWheel As System.Windows.Forms.Panel
+    Friend WithEvents cmdLabWheel As System.Windows.Forms.Button
     Friend WithEvents TrackBar1 As System.Windows.Forms.TrackBar
     Friend WithEvents menuLicense As System.Windows.Forms.ToolStripMenuItem
 

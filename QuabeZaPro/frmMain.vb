@@ -34,15 +34,15 @@ Public Class frmMain
     'update of difference measures when one of the color panels changes
     Private Sub pn_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnColor1.BackColorChanged, pnColor2.BackColorChanged
 
-        lbBrightnessDiff.Text = "BrightnessDiff: " & _gc.GetBrightnessDifference(pnColor1.BackColor, pnColor2.BackColor) & " / " & (125).ToString
-        lbColorDiff.Text = "ColorDiff: " & _gc.GetColorDifference(pnColor1.BackColor, pnColor2.BackColor) & " / " & (500).ToString
+        lbBrightnessDiff.Text = "BrightnessDiff: " & _gc.GetBrightnessDifference(pnColor1.BackColor, pnColor2.BackColor) & " / " & LorvaFen.LorvaFen.BRIGHTNESS_THRESHOLD.ToString
+        lbColorDiff.Text = "ColorDiff: " & _gc.GetColorDifference(pnColor1.BackColor, pnColor2.BackColor) & " / " & LorvaFen.LorvaFen.COLORDIFF_THRESHOLD.ToString
 
         lbLABDistance.Text = "LAB Distance: " & _gc.GetDistanceInLAB(pnColor1.BackColor, pnColor2.BackColor)
 
     End Sub
 
     'callout to the color picker control.
-    Private Sub LaunchColorPicker(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel14.Click, Panel7.Click, Panel9.Click, Panel16.Click, Panel8.Click, Panel1.Click, pnColor1.Click, pnColor2.Click, pnBlob2.Click, pnBlob1.Click
+    Private Sub LaunchColorPicker(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnBlobLABColor1.Click, pnLinearColor2.Click, pnCentroidColor2.Click, pnCentroidColor1.Click, pnBlobLABColor2.Click, pnLinearColor1.Click, pnColor1.Click, pnColor2.Click, pnBlob2.Click, pnBlob1.Click
 
         Dim r, g, b As Byte
 
@@ -81,7 +81,7 @@ Public Class frmMain
         _pBlobLAB.dL = trackL.Value
         _pBlobLAB.dC = trackC.Value
 
-        Me._pBlobLAB.GenerateColors_2BlobsIntersecting(Panel14.BackColor, Panel8.BackColor)
+        Me._pBlobLAB.GenerateColors_2BlobsIntersecting(pnBlobLABColor1.BackColor, pnBlobLABColor2.BackColor)
 
     End Sub
 
@@ -102,7 +102,7 @@ Public Class frmMain
 
         _pLinearRGB.dL = trackL.Value
         _pLinearRGB.dC = trackC.Value
-        Me._pLinearRGB.GenerateColors_LinearInBetweenRGB(Panel1.BackColor, Panel7.BackColor, 5)
+        Me._pLinearRGB.GenerateColors_LinearInBetweenRGB(pnLinearColor1.BackColor, pnLinearColor2.BackColor, 5)
 
     End Sub
 
@@ -130,12 +130,12 @@ Public Class frmMain
         Dim BGRcolors As ArrayList = New ArrayList()
         ' All six start panels feed the centroid, including those used by the LinearRGB and
         ' BlobLAB rows.
-        BGRcolors.Add(Me.Panel1.BackColor)
-        BGRcolors.Add(Me.Panel7.BackColor)
-        BGRcolors.Add(Me.Panel8.BackColor)
-        BGRcolors.Add(Me.Panel14.BackColor)
-        BGRcolors.Add(Me.Panel16.BackColor)
-        BGRcolors.Add(Me.Panel9.BackColor)
+        BGRcolors.Add(Me.pnLinearColor1.BackColor)
+        BGRcolors.Add(Me.pnLinearColor2.BackColor)
+        BGRcolors.Add(Me.pnBlobLABColor2.BackColor)
+        BGRcolors.Add(Me.pnBlobLABColor1.BackColor)
+        BGRcolors.Add(Me.pnCentroidColor1.BackColor)
+        BGRcolors.Add(Me.pnCentroidColor2.BackColor)
 
         Me._pCentroidLAB.GenerateColors_NewLABCentroid(BGRcolors)
 
@@ -195,34 +195,34 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub cmdLabWheel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLabWheel.Click
         ' Without clearing, a second click would find every earlier pixel already present, so
         ' Contains would skip it and nothing would be recomputed.
         pixelcolored.Clear()
         Dim cRGB As Color
-        Dim COLORWHEELLIGHTvalue As Double
-        Dim COLORWHEELSHADEvalue As Double
-        Dim ColorCycle As Double
+        Dim i As Double
+        Dim a As Double
+        Dim b As Double
         Dim item As Point
-        Dim g As Graphics = Me.Panel2.CreateGraphics
+        Dim g As Graphics = Me.pnLabWheel.CreateGraphics
 
-        For COLORWHEELLIGHTvalue = 0 To 10
+        For i = 0 To 10
 
             ' The a and b values run from -100 to 100 and are shifted by 100 to get pixel
-            ' coordinates from 0 to 200 inside Panel2.
-            For COLORWHEELSHADEvalue = -100 To 100 Step 1
-                For ColorCycle = -100 To 100 Step 1
+            ' coordinates from 0 to 200 inside pnLabWheel.
+            For a = -100 To 100 Step 1
+                For b = -100 To 100 Step 1
                     ' Lightness runs from 100 down to 0 in steps of 10, so the first lightness
                     ' that converts claims a pixel and darker levels skip it. Each pixel therefore
                     ' shows the lightest convertible color for its a,b pair. For example, i=3
                     ' gives L=70, and a=-100 maps to x=0.
-                    If pixelcolored.Contains(New Point(COLORWHEELSHADEvalue + 100, ColorCycle + 100)) = True Then
+                    If pixelcolored.Contains(New Point(a + 100, b + 100)) = True Then
                     Else
                         ' A pixel is cached only when CIEtoRGB returns True. A pair that never
-                        ' converts at any lightness stays undrawn and shows Panel2's white
+                        ' converts at any lightness stays undrawn and shows pnLabWheel's white
                         ' background.
-                        If _gc.CIEtoRGB(100 - COLORWHEELLIGHTvalue * 10, COLORWHEELSHADEvalue, ColorCycle, cRGB) = True Then
-                            pixelcolored.Add(New Point(COLORWHEELSHADEvalue + 100, ColorCycle + 100), cRGB)
+                        If _gc.CIEtoRGB(100 - i * 10, a, b, cRGB) = True Then
+                            pixelcolored.Add(New Point(a + 100, b + 100), cRGB)
                         End If
                     End If
                 Next
@@ -242,7 +242,7 @@ Public Class frmMain
     ''' Drawing done through CreateGraphics is lost when the panel repaints, so the panel's Paint
     ''' redraws the cached wheel from pixelcolored.
     ''' </summary>
-    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
+    Private Sub pnLabWheel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnLabWheel.Paint
         Dim g As Graphics = e.Graphics
         Dim item As Point
 

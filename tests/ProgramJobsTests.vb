@@ -140,10 +140,10 @@ Public Class TestBenchTests
         Assert.Equal("ColorDiff: 765 / 500", Part(Of Label)(bench, "lbColorDiff").Text)
         Assert.StartsWith("LAB Distance: 100.0000", Part(Of Label)(bench, "lbLABDistance").Text)
 
-        Part(Of Button)(bench, "Button2").PerformClick()
+        Part(Of Button)(bench, "cmdLabWheel").PerformClick()
         Dim wheel As Hashtable = CType(GetType(frmMain).GetField("pixelcolored", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bench), Hashtable)
         Assert.Equal(Color.White.ToArgb, CType(wheel(New Point(100, 100)), Color).ToArgb)
-        Dim panel As Panel = Part(Of Panel)(bench, "Panel2")
+        Dim panel As Panel = Part(Of Panel)(bench, "pnLabWheel")
         Using shot As New Bitmap(panel.Width, panel.Height)
             panel.DrawToBitmap(shot, New Rectangle(Point.Empty, panel.Size))
             Assert.Equal(CType(wheel(New Point(150, 100)), Color).ToArgb, shot.GetPixel(150, 100).ToArgb)
