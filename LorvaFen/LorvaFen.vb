@@ -169,7 +169,6 @@ Public Class LorvaFen
         _X = LX / ref_Y
         _Y = LY / ref_Y
         _Z = LZ / ref_Y
-        'PART 2
         Dim r As Double = _X * 3.2406 + _Y * -1.5372 + _Z * -0.4986
         Dim g As Double = _X * -0.9689 + _Y * 1.8758 + _Z * 0.0415
         Dim b2 As Double = _X * 0.0557 + _Y * -0.204 + _Z * 1.057

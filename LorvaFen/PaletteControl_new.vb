@@ -385,7 +385,6 @@ Public Class PaletteControl_new
         _cWidth = tmpStruct.cWidth
         _cHeight = tmpStruct.cHeight
         _cGap = tmpStruct.cGap
-        _Cells = tmpStruct.pCells
         _dC = tmpStruct.dC
         _dL = tmpStruct.dL
         _StartColor = tmpStruct.StartColor
@@ -565,9 +564,6 @@ Public Class PaletteControl_new
             Dim sResult As String = ""
             Dim tColor As Color = _Cells(Index).cColor
             If tColor = Nothing Then Return ""
-            Dim iR As Byte = tColor.R
-            Dim iG As Byte = tColor.G
-            Dim iB As Byte = tColor.B
             Dim iC As Byte
             Dim iM As Byte
             Dim iY As Byte
@@ -792,7 +788,7 @@ Public Class PaletteControl_new
         Repaint(True, True)
     End Sub
     Public Sub GenerateColors_LinearInBetweenRGB(ByVal color1 As Color, ByVal color2 As Color, ByVal IntervalCount As Integer)
-        Dim colorsList As New ArrayList
+        Dim colorsList As ArrayList
         Dim tIdx As Integer
         colorsList = _gc.GetLinearDistributionOf2ColorsInRGB(color1, color2, IntervalCount)
         ' The result must hold exactly IntervalCount colours. The palette then becomes one row of
@@ -1014,41 +1010,40 @@ Public Class PaletteControl_new
 
                 cSpacing = 0.1 * Me.Width
                 cSpacing2 = 0.25 * Me.Width
-                Dim xPoints As Integer()
-                xPoints = New Integer() {cSpacing2, cSpacing, cSpacing, cSpacing, _
+                Dim cellWidths As Integer()
+                cellWidths = New Integer() {cSpacing2, cSpacing, cSpacing, cSpacing, _
                                                    cSpacing, cSpacing, Me.Width - (cSpacing2 + (5 * cSpacing)), cSpacing2, _
                                                    cSpacing * 5, Me.Width - (cSpacing2 + (5 * cSpacing)), cSpacing2, cSpacing, _
                                                    cSpacing, cSpacing, cSpacing, cSpacing, Me.Width - (cSpacing2 + (5 * cSpacing))}
-                Dim tWidth As Integer = 1 / 3 * Me.Height
-                Dim yPoints As Integer()
-                yPoints = New Integer() {0, cSpacing2, cSpacing2 + cSpacing * 1, cSpacing2 + cSpacing * 2, _
+                Dim cellHeight As Integer = 1 / 3 * Me.Height
+                Dim xCoords As Integer()
+                xCoords = New Integer() {0, cSpacing2, cSpacing2 + cSpacing * 1, cSpacing2 + cSpacing * 2, _
                                          cSpacing2 + cSpacing * 3, cSpacing2 + cSpacing * 4, cSpacing2 + cSpacing * 5, 0, _
                                          cSpacing2, cSpacing2 + cSpacing * 5, 0, cSpacing2, _
                                          cSpacing2 + cSpacing * 1, cSpacing2 + cSpacing * 2, cSpacing2 + cSpacing * 3, cSpacing2 + cSpacing * 4, _
                                          cSpacing2 + cSpacing * 5}
 
-                Dim bHeight As Integer() = New Integer() {0, 0, 0, 0, 0, 0, 0, tWidth, tWidth, tWidth, _
-                                                         tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2}
+                Dim yCoords As Integer() = New Integer() {0, 0, 0, 0, 0, 0, 0, cellHeight, cellHeight, cellHeight, _
+                                                         cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2}
                 Dim R As Rectangle
                 For i = 0 To 16
-                    ' Despite the names, yPoints holds each cell's x, bHeight its y, xPoints its
-                    ' width and tWidth the shared height. At 320x240, cSpacing is 32, cSpacing2 80
-                    ' and tWidth 80. That gives three 80px rows of 7, 3 and 7 cells, and start
-                    ' cell 8 is the 160px-wide middle of row two (x 80 to 240).
-                    R = New Rectangle(yPoints(i), bHeight(i), xPoints(i), tWidth)
+                    ' At 320x240, cSpacing is 32, cSpacing2 80 and cellHeight 80. That gives three
+                    ' 80px rows of 7, 3 and 7 cells, and start cell 8 is the 160px-wide middle of
+                    ' row two (x 80 to 240).
+                    R = New Rectangle(xCoords(i), yCoords(i), cellWidths(i), cellHeight)
                     _Cells.Add(New Cell_new(CType(tmpList(i), Cell_new).cColor, i, R, CType(tmpList(i), Cell_new).IsLocked))
 
                 Next
 
             ElseIf _Style = pStyle.patch4 Then
                 _Cells = New CellList_new(pStyle.patch4)
-                Dim xPoints As Integer() = New Integer() {Me.Width * 0.4, Me.Width * 0.2, Me.Width - CInt(Me.Width * 0.6), Me.Width * 0.6, Me.Width * 0.2}
-                Dim yPoints As Integer() = New Integer() {Me.Height, Me.Height * 0.3, Me.Height, Me.Height * 0.4, Me.Height - CInt(Me.Height * 0.3) - CInt(Me.Height * 0.4)}
-                Dim xCoords As Integer() = New Integer() {0, Me.Width * 0.4, CInt(Me.Width * 0.4) + xPoints(1), Me.Width * 0.2, Me.Width * 0.4}
+                Dim cellWidths As Integer() = New Integer() {Me.Width * 0.4, Me.Width * 0.2, Me.Width - CInt(Me.Width * 0.6), Me.Width * 0.6, Me.Width * 0.2}
+                Dim cellHeights As Integer() = New Integer() {Me.Height, Me.Height * 0.3, Me.Height, Me.Height * 0.4, Me.Height - CInt(Me.Height * 0.3) - CInt(Me.Height * 0.4)}
+                Dim xCoords As Integer() = New Integer() {0, Me.Width * 0.4, CInt(Me.Width * 0.4) + cellWidths(1), Me.Width * 0.2, Me.Width * 0.4}
                 Dim yCoords() As Integer = New Integer() {0, 0, 0, Me.Height * 0.3, CInt(Me.Height * 0.4) + CInt(Me.Height * 0.3)}
                 Dim R As Rectangle
                 For i = 0 To 4
-                    R = New Rectangle(xCoords(i), yCoords(i), xPoints(i), yPoints(i))
+                    R = New Rectangle(xCoords(i), yCoords(i), cellWidths(i), cellHeights(i))
                     _Cells.Add(New Cell_new(CType(tmpList(i), Cell_new).cColor, i, R, CType(tmpList(i), Cell_new).IsLocked))
                 Next
             Else
@@ -1088,30 +1083,30 @@ Public Class PaletteControl_new
         If _Style = pStyle.patch16 Then
             _Cells = New CellList_new(pStyle.patch16)
             Dim cDist = 40
-            Dim xPoints As Integer() = New Integer() {100, cDist, cDist, cDist, cDist, cDist, 100, 100, cDist * 5, 100, _
+            Dim cellWidths As Integer() = New Integer() {100, cDist, cDist, cDist, cDist, cDist, 100, 100, cDist * 5, 100, _
                                    100, cDist, cDist, cDist, cDist, cDist, 100}
-            Dim tWidth = 100
-            Dim yPoints As Integer() = New Integer() {0, 100, 100 + cDist * 1, 100 + cDist * 2, 100 + cDist * 3, 100 + cDist * 4, 100 + cDist * 5, 0, _
+            Dim cellHeight = 100
+            Dim xCoords As Integer() = New Integer() {0, 100, 100 + cDist * 1, 100 + cDist * 2, 100 + cDist * 3, 100 + cDist * 4, 100 + cDist * 5, 0, _
                                   100, 100 + cDist * 5, 0, 100, 100 + cDist * 1, 100 + cDist * 2, 100 + cDist * 3, 100 + cDist * 4, 100 + cDist * 5}
-            Dim bHeight As Integer() = {0, 0, 0, 0, 0, 0, 0, tWidth, tWidth, tWidth, _
-                                   tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2, tWidth * 2}
+            Dim yCoords As Integer() = {0, 0, 0, 0, 0, 0, 0, cellHeight, cellHeight, cellHeight, _
+                                   cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2, cellHeight * 2}
             Dim R As Rectangle
             For i = 0 To 16
-                R = New Rectangle(yPoints(i), bHeight(i), xPoints(i), tWidth)
+                R = New Rectangle(xCoords(i), yCoords(i), cellWidths(i), cellHeight)
                 _Cells.Add(New Cell_new(Color.AliceBlue, i, R, False))
             Next
         ElseIf _Style = pStyle.patch4 Then
 
 
             _Cells = New CellList_new(pStyle.patch4)
-            Dim xPoints As Integer() = New Integer() {160, 80, 160, 240, 80}
-            Dim yPoints As Integer() = New Integer() {300, 90, 300, 120, 90}
+            Dim cellWidths As Integer() = New Integer() {160, 80, 160, 240, 80}
+            Dim cellHeights As Integer() = New Integer() {300, 90, 300, 120, 90}
             Dim xCoords As Integer() = New Integer() {0, 160, 240, 80, 160}
             Dim yCoords() As Integer = New Integer() {0, 0, 0, 90, 210}
 
             Dim R As Rectangle
             For i = 0 To 4
-                R = New Rectangle(xCoords(i), yCoords(i), xPoints(i), yPoints(i))
+                R = New Rectangle(xCoords(i), yCoords(i), cellWidths(i), cellHeights(i))
 
 
                 _Cells.Add(New Cell_new(Color.AliceBlue, i, R, False))
@@ -1494,13 +1489,13 @@ Public Class PaletteControl_new
         Next
         Repaint(True, True)
     End Sub
-    Private Sub SlimToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxSlim.Click
+    Private Sub ctxSlim_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxSlim.Click
         SetPaletteStyle(pStyle.MxN, 25, 5, 30, 30, 1)
     End Sub
     ''' <summary>
     ''' One row of eight 30px cells with no gap, which is 240x30.
     ''' </summary>
-    Private Sub HugeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxNormal.Click
+    Private Sub ctxNormal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxNormal.Click
         SetPaletteStyle(pStyle.MxN, 1, 8, 30, 30, 0)
     End Sub
     Private Sub ctxLockAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxLockAll.Click

@@ -124,7 +124,7 @@ Public Class frmMain
         _pCentroidLAB.dL = trackL.Value
         _pCentroidLAB.dC = trackC.Value
 
-        'STEP 1: create list of input Colors in "BGRcolors"
+        'create list of input Colors in "BGRcolors"
 
 
         Dim BGRcolors As ArrayList = New ArrayList()
