@@ -15,8 +15,7 @@ Public Class Pic2Color
     Private Function rgb2idx(ByVal rgb() As Integer) As Integer
         ' Packs channels as 00RRGGBB, e.g. {16, 32, 48} gives &H102030 = 1056816; channels must
         ' stay within 0..255 or they spill into their neighbours.
-        Dim idx As Integer = rgb(0) << 16 Or rgb(1) << 8 Or rgb(2)
-        Return idx
+        Return rgb(0) << 16 Or rgb(1) << 8 Or rgb(2)
     End Function
     'converts an int value in form of 00RRGGBB to an array of three RGB values scaled 0..255
     Private Function idx2rgb(ByVal color As Integer) As Integer()
@@ -218,7 +217,6 @@ Public Class Pic2Color
     Private Function avg(ByVal rgbs As ArrayList) As Integer()
         Dim n As Integer = rgbs.Count, rs As Integer, gr As Integer, bl As Integer, rgb As Integer()
         If n <> 0 Then
-            rs = gr = bl = 0
             For Each rgb In rgbs
                 rs += rgb(0)
                 gr += rgb(1)

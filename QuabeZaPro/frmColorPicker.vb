@@ -65,16 +65,11 @@ Public Class frmColorPicker
         ' The Picture tab is hidden. Its controls still sit in _controlPicture and follow its Tag
         ' like the other groups.
         cmdFromPicture.Visible = False
-        Dim c() As Control = {Me.cmdFromValue, Me.cmdFromName, Me.cmdFromPalette, Me.cmdFromPicture}
-        Me._controlTab = c
-        Dim v() As Control = {Me.flowHSB, Me.flowRGB, Me.flowCMYK, Me.flowHEX, Me.pnHS, Me.pnB}
-        Me._controlValue = v
-        Dim n() As Control = {Me.flowNamelist, Me.pnFromName}
-        Me._controlName = n
-        Dim p() As Control = {Me.cmdBrowseDir, Me.pnFromPalette, Me.tbDirectory, Me.lbSelectAColor_Palette, Me.pnPreviewPalette}
-        Me._controlPalette = p
-        Dim w() As Control = {Me.tbImagePath, Me.cmdBrowse, Me.lbSelectAColor, Me.pbPreview, Me.pnExtractedColors}
-        Me._controlPicture = w
+        Me._controlTab = New Control() {Me.cmdFromValue, Me.cmdFromName, Me.cmdFromPalette, Me.cmdFromPicture}
+        Me._controlValue = New Control() {Me.flowHSB, Me.flowRGB, Me.flowCMYK, Me.flowHEX, Me.pnHS, Me.pnB}
+        Me._controlName = New Control() {Me.flowNamelist, Me.pnFromName}
+        Me._controlPalette = New Control() {Me.cmdBrowseDir, Me.pnFromPalette, Me.tbDirectory, Me.lbSelectAColor_Palette, Me.pnPreviewPalette}
+        Me._controlPicture = New Control() {Me.tbImagePath, Me.cmdBrowse, Me.lbSelectAColor, Me.pbPreview, Me.pnExtractedColors}
         Me.BackColor = Me._bgColor
         Me.pnMain.BackColor = Color.White
         Me.tbImagePath.BackColor = Color.White
@@ -224,8 +219,7 @@ Public Class frmColorPicker
         ' the matching panel visibility.
         Me.tab_Click(Nothing, Nothing)
 
-        Dim x = MyBase.ShowDialog
-        If x = Windows.Forms.DialogResult.OK Then
+        If MyBase.ShowDialog = Windows.Forms.DialogResult.OK Then
             Return Me._StartColor
         Else
             Return CurrentColor
@@ -469,43 +463,43 @@ Public Class frmColorPicker
     ''' <summary>
     ''' Generates the 101 bitmap files HSB_Map_B0 to HSB_Map_B100 that LoadHSMaps reads as
     ''' resources, one per brightness percent. Each is 360 x 100, with hue on x (0 to 359) and
-    ''' saturation on y. The inner variable vv is the saturation row here, 0 to 99.
+    ''' saturation on y.
     ''' </summary>
     Public Sub drawHSMap(ByVal DestDir As String)
         Dim r, g, b As Byte
         Dim nextColor As Color
         Dim xStep As Integer = 1
         Dim yStep As Integer = 1
-        Dim FileCount As Single = 0
+        Dim vv As Single = 0
         Dim bSize As Size = New Size(1, 1)
         Dim xNext, yNext As Integer
-        Dim hh, vv As Single
+        Dim hh, ss As Single
         hh = 0
-        vv = 0
+        ss = 0
 
 
         Dim mapBitmap As Bitmap
-        For FileCount = 0 To 100
+        For vv = 0 To 100
             mapBitmap = New Bitmap(360, 100)
             hh = 0
             Do
-                vv = 0
+                ss = 0
                 Do
                     xNext = CInt(hh / xStep * bSize.Width)
-                    yNext = CInt(vv)
-                    Me._gc.HSBtoRGB(hh, vv / 100, FileCount / 100, r, g, b)
-                    nextColor = Color.FromArgb(CInt(r), CInt(g), CInt(b))
+                    yNext = CInt(ss)
+                    Me._gc.HSBtoRGB(hh, ss / 100, vv / 100, r, g, b)
+                    nextColor = Color.FromArgb(r, g, b)
                     For x As Integer = xNext To xNext + bSize.Width - 1
                         For y As Integer = yNext To yNext + bSize.Height - 1
                             mapBitmap.SetPixel(x, y, nextColor)
                         Next
                     Next
-                    vv = vv + yStep
-                Loop Until vv > 100 - yStep
+                    ss = ss + yStep
+                Loop Until ss > 100 - yStep
                 hh = hh + xStep
             Loop Until hh > 360 - xStep
 
-            mapBitmap.Save(DestDir & "\HSB_Map_B" & CStr(FileCount) & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
+            mapBitmap.Save(DestDir & "\HSB_Map_B" & CStr(vv) & ".bmp", System.Drawing.Imaging.ImageFormat.Bmp)
             mapBitmap.Dispose()
         Next
 
@@ -521,8 +515,6 @@ Public Class frmColorPicker
 
         ' Load image using bitmap file
         Me.pnHS.BackgroundImage = Me._HSMaps(CInt(Me._vv))
-
-        Dim g As Graphics = Me.pnHS.CreateGraphics()
     End Sub
 
 #End Region
@@ -547,7 +539,7 @@ Public Class frmColorPicker
             ' With the panel 187 px high, steps sit about 1.87 px apart (v 50 gives JJ =
             ' CInt(93.5) = 94). Each step is drawn on two lines so no gaps show.
             JJ = CInt(v * Me.pnB.Height / 100)
-            Using p As New Pen(System.Drawing.Color.FromArgb(CInt(rg), CInt(gg), CInt(bg)), 1)
+            Using p As New Pen(System.Drawing.Color.FromArgb(rg, gg, bg), 1)
                 graph.DrawLine(p, 0, JJ, Me.pnB.Width - 1, JJ)
                 graph.DrawLine(p, 0, JJ + 1, Me.pnB.Width - 1, JJ + 1)
             End Using
@@ -659,9 +651,9 @@ Public Class frmColorPicker
         Me.vBoxS.Value_Int = CInt(s * 100)
         Me.vBoxV.Value_Int = CInt(v * 100)
         Me.vBoxC.Value_Int = CC
-        Me.vBoxM.Value_Int = CInt(MM)
-        Me.vBoxY.Value_Int = CInt(YY)
-        Me.vBoxK.Value_Int = CInt(KK)
+        Me.vBoxM.Value_Int = MM
+        Me.vBoxY.Value_Int = YY
+        Me.vBoxK.Value_Int = KK
 
         ' The picker state comes from the rounded box values, not from h, s and v directly, so the
         ' HS map index is always a whole brightness percent.
@@ -696,7 +688,7 @@ Public Class frmColorPicker
             R = CType(Me.vBoxR.Value_Int, Byte)
             G = CType(Me.vBoxG.Value_Int, Byte)
             B = CType(Me.vBoxB.Value_Int, Byte)
-            newColor = Color.FromArgb(CInt(R), CInt(G), CInt(B))
+            newColor = Color.FromArgb(R, G, B)
             Me._gc.RGBtoHSB(newColor, h, ss, v)
             Me._gc.RGBtoCMYK(R, G, B, C, M, Y, K)
             Me.vBoxH.Value_Int = CInt(h)
@@ -708,7 +700,7 @@ Public Class frmColorPicker
             Me.vBoxK.Value_Int = K
         ElseIf box Is Me.vBoxH Or box Is Me.vBoxS Or box Is Me.vBoxV Then
             Me._gc.HSBtoRGB(CSng(Me.vBoxH.Value_Int), CSng(Me.vBoxS.Value_Int / 100), CSng(Me.vBoxV.Value_Int / 100), R, G, B)
-            newColor = Color.FromArgb(CInt(R), CInt(G), CInt(B))
+            newColor = Color.FromArgb(R, G, B)
             Me._gc.RGBtoCMYK(R, G, B, C, M, Y, K)
             Me.vBoxR.Value_Int = R
             Me.vBoxG.Value_Int = G
@@ -719,7 +711,7 @@ Public Class frmColorPicker
             Me.vBoxK.Value_Int = K
         ElseIf box Is Me.vBoxC Or box Is Me.vBoxM Or box Is Me.vBoxY Or box Is Me.vBoxK Then
             Me._gc.CMYKtoRGB(Me.vBoxC.Value_Int, Me.vBoxM.Value_Int, Me.vBoxY.Value_Int, Me.vBoxK.Value_Int, R, G, B)
-            newColor = Color.FromArgb(CInt(R), CInt(G), CInt(B))
+            newColor = Color.FromArgb(R, G, B)
             Me._gc.RGBtoHSB(newColor, h, ss, v)
             Me.vBoxR.Value_Int = R
             Me.vBoxG.Value_Int = G
@@ -763,7 +755,7 @@ Public Class frmColorPicker
             Dim H, S, V As Double
             Dim newColor As Color
             Me._gc.HEXtoRGB(newStrValue, R, G, B)
-            newColor = Color.FromArgb(CInt(R), CInt(G), CInt(B))
+            newColor = Color.FromArgb(R, G, B)
             Me._gc.RGBtoCMYK(R, G, B, C, M, Y, K)
             Me._gc.RGBtoHSB(newColor, H, S, V)
             Me.vBoxR.Value_Int = R
