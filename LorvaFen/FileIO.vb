@@ -293,12 +293,12 @@ Public Class FileIO
 
         'do cell info
         Dim i As Integer
-        Dim cCell As Color
+        Dim cColor As Color
         Dim cName As String
         Dim cIsLocked As Integer
         For i = 0 To ColorsList.Count - 1
             h &= "<cCell>" & s
-            cCell = DirectCast(ColorsList(i), System.Drawing.Color)
+            cColor = DirectCast(ColorsList(i), System.Drawing.Color)
             ' Cell names are written by index, and loading takes no data from cName beyond its
             ' count.
             cName = "color" & i
@@ -307,10 +307,10 @@ Public Class FileIO
             If CBool(IsLockedList(i)) Then cIsLocked = 1
             h &= writeElementXML("cIsLocked", cIsLocked.ToString) & s
             h &= "<cColor>" & s
-            h &= writeElementXML("cR", cCell.R.ToString) & s
-            h &= writeElementXML("cG", cCell.G.ToString) & s
-            h &= writeElementXML("cB", cCell.B.ToString) & s
-            h &= writeElementXML("cHEX", g.RGBtoHEX(cCell.R, cCell.G, cCell.B)) & s
+            h &= writeElementXML("cR", cColor.R.ToString) & s
+            h &= writeElementXML("cG", cColor.G.ToString) & s
+            h &= writeElementXML("cB", cColor.B.ToString) & s
+            h &= writeElementXML("cHEX", g.RGBtoHEX(cColor.R, cColor.G, cColor.B)) & s
             h &= "</cColor>" & s
             h &= "</cCell>" & s
         Next
